@@ -103,7 +103,7 @@ Public Class frmActive
         ' The status word is the last two of the RecvLen bytes, indices 19 and 20 here; each is
         ' padded to two hex digits so &H0 reads "00".
         For i = RecvLen - 2 To RecvLen - 1
-            strTemp = strTemp + Right("00" & Hex(Recvbuff(i)), 2)
+            strTemp = strTemp + Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(i)), 2)
         Next
 
         ' SendData runs only on a 9000 status; a failed CardControl exits earlier with no message

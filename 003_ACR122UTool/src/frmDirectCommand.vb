@@ -73,7 +73,7 @@ Public Class frmDirectCommand
         For ctr = 0 To RecvLen - 1
             ' Zero bytes are left out, so a reply byte of 00 never shows in the output.
             If Recvbuff(ctr) <> 0 Then
-                DataOut = DataOut & Right("00" & Hex(Recvbuff(ctr)), 2) & " "
+                DataOut = DataOut & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(ctr)), 2) & " "
             End If
         Next
         frmMain.RTB1.SelectionColor = Color.Black

@@ -173,7 +173,7 @@ Public Class frmRC
             .RTB1.SelectionColor = Color.Black
             ' The byte is printed in decimal and cut to its last two digits, not in hex. For
             ' example, 1 prints as 01 and 16 prints as 16.
-            .RTB1.SelectedText = "< State: " & Right("00" & Sendbuff(8), 2) & vbCrLf
+            .RTB1.SelectedText = "< State: " & Microsoft.VisualBasic.Right("00" & Sendbuff(8), 2) & vbCrLf
             .RTB1.SelectedText = "Antenna Turn ON Success" & vbCrLf
             .RTB1.Select(.RTB1.Text.Length, 0)
             .RTB1.ScrollToCaret()
@@ -223,7 +223,7 @@ Public Class frmRC
         With frmMain
             .RTB1.SelectionColor = Color.Black
             ' As in the ON handler, this byte is printed in decimal and kept to two digits.
-            .RTB1.SelectedText = "< State: " & Right("00" & Sendbuff(8), 2) & vbCrLf
+            .RTB1.SelectedText = "< State: " & Microsoft.VisualBasic.Right("00" & Sendbuff(8), 2) & vbCrLf
             .RTB1.SelectedText = "Antenna Turn OFF Success" & vbCrLf
             .RTB1.Select(.RTB1.Text.Length, 0)
             .RTB1.ScrollToCaret()
@@ -312,7 +312,7 @@ Public Class frmRC
         ' The last two received bytes are the status word. For example, with RecvLen = 6 these are
         ' bytes 4 and 5.
         For i = (RecvLen - 2) To (RecvLen - 1)
-            retStr = retStr & Right("00" + Hex(Recvbuff(i)), 2) & " "
+            retStr = retStr & Microsoft.VisualBasic.Right("00" + Hex(Recvbuff(i)), 2) & " "
         Next i
 
         With frmMain
@@ -325,7 +325,7 @@ Public Class frmRC
         ' RecvLen = 6, bytes 0 to 3 form the UID and i ends at 4. With RecvLen = 2 the loop does
         ' not run and the UID is empty.
         For i = 0 To RecvLen - 3
-            retStr = retStr & Right("00" + Hex(Recvbuff(i)), 2) & " "
+            retStr = retStr & Microsoft.VisualBasic.Right("00" + Hex(Recvbuff(i)), 2) & " "
         Next i
 
         ' 90 00 is the success status word; anything else is reported as an error.
@@ -377,7 +377,7 @@ Public Class frmRC
 
         retStr = ""
         For i = (RecvLen - 2) To (RecvLen - 1)
-            retStr = retStr & Right("00" + Hex(Recvbuff(i)), 2) & " "
+            retStr = retStr & Microsoft.VisualBasic.Right("00" + Hex(Recvbuff(i)), 2) & " "
         Next i
 
         With frmMain
@@ -388,7 +388,7 @@ Public Class frmRC
         retStr = ""
         ' Same layout as the UID reply: i ends at RecvLen - 2, pointing at the status word.
         For i = 0 To RecvLen - 3
-            retStr = retStr & Right("00" + Hex(Recvbuff(i)), 2) & " "
+            retStr = retStr & Microsoft.VisualBasic.Right("00" + Hex(Recvbuff(i)), 2) & " "
         Next i
 
         If (Recvbuff(i) = &H90 And Recvbuff(i + 1) = &H0) Then
@@ -463,60 +463,60 @@ Public Class frmRC
 
             With frmMain
                 .RTB1.SelectionColor = Color.Black
-                .RTB1.SelectedText = "> Error Code: " & Right("00" & Hex(Recvbuff(2)), 2) & vbCrLf
+                .RTB1.SelectedText = "> Error Code: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(2)), 2) & vbCrLf
 
                 ' Only the value 01 counts as field present; every other value prints the
                 ' not-present text.
                 If Recvbuff(3) = &H1 Then
-                    .RTB1.SelectedText = "> Field: " & Right("00" & Hex(Recvbuff(3)), 2) _
+                    .RTB1.SelectedText = "> Field: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(3)), 2) _
                                            & "  (RF Field is Present and Detected)" & vbCrLf
                 Else
-                    .RTB1.SelectedText = "> Field: " & Right("00" & Hex(Recvbuff(3)), 2) _
+                    .RTB1.SelectedText = "> Field: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(3)), 2) _
                                           & "  (RF Field is NOT Present and NOT Detected)" & vbCrLf
                 End If
 
-                .RTB1.SelectedText = "> Number of Target: " & Right("00" & Hex(Recvbuff(4)), 2) & vbCrLf
-                .RTB1.SelectedText = "> Logical Number: " & Right("00" & Hex(Recvbuff(5)), 2) & vbCrLf
+                .RTB1.SelectedText = "> Number of Target: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(4)), 2) & vbCrLf
+                .RTB1.SelectedText = "> Logical Number: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(5)), 2) & vbCrLf
 
                 ' Only 00, 01 and 02 are decoded (106, 212 and 424 kbps); any other value prints
                 ' no line.
                 Select Case Recvbuff(6)
                     Case &H0
-                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Right("00" & Hex(Recvbuff(6)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(6)), 2) _
                                             & "  (106 kbps)" & vbCrLf
                     Case &H1
-                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Right("00" & Hex(Recvbuff(6)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(6)), 2) _
                                             & "  (212 kbps)" & vbCrLf
                     Case &H2
-                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Right("00" & Hex(Recvbuff(6)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Reception: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(6)), 2) _
                                             & "  (424 kbps)" & vbCrLf
                 End Select
 
                 Select Case Recvbuff(7)
                     Case &H0
-                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Right("00" & Hex(Recvbuff(7)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(7)), 2) _
                                           & "  (106 kbps)" & vbCrLf
                     Case &H1
-                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Right("00" & Hex(Recvbuff(7)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(7)), 2) _
                                           & "  (212 kbps)" & vbCrLf
                     Case &H2
-                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Right("00" & Hex(Recvbuff(7)), 2) _
+                        .RTB1.SelectedText = "> Bit Rate in Transmission: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(7)), 2) _
                       & "  (424 kbps)" & vbCrLf
                 End Select
 
                 ' Values 03 to 0F, and anything not listed, print no modulation line.
                 Select Case Recvbuff(8)
                     Case &H0
-                        .RTB1.SelectedText = "> Modulation Type: " & Right("00" & Hex(Recvbuff(8)), 2) _
+                        .RTB1.SelectedText = "> Modulation Type: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(8)), 2) _
                                           & "  (ISO14443 or Mifare)" & vbCrLf
                     Case &H1
-                        .RTB1.SelectedText = "> Modulation Type: " & Right("00" & Hex(Recvbuff(8)), 2) _
+                        .RTB1.SelectedText = "> Modulation Type: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(8)), 2) _
                                           & "  (Active Mode)" & vbCrLf
                     Case &H2
-                        .RTB1.SelectedText = "> Modulation Type: " & Right("00" & Hex(Recvbuff(8)), 2) _
+                        .RTB1.SelectedText = "> Modulation Type: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(8)), 2) _
                               & "  (Innovision Jewel tag)" & vbCrLf
                     Case &H10
-                        .RTB1.SelectedText = "> Modulation Type: " & Right("00" & Hex(Recvbuff(8)), 2) _
+                        .RTB1.SelectedText = "> Modulation Type: " & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(8)), 2) _
                                             & "  (FeliCa)" & vbCrLf
                     Case &H3 To &HF
                         '' Disabled

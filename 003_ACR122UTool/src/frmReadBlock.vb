@@ -44,7 +44,7 @@ Public Class frmReadBlock
             'Read in HEX MODE
             If rbHex.Checked = True Then
                 ' Pads each byte to two hex digits, so 10 becomes "0A".
-                message = message & Right("00" & Hex(Recvbuff(i)), 2) & " "
+                message = message & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(i)), 2) & " "
                 'Read in ASCII MODE
             Else
                 If rbASC.Checked = True Then
@@ -63,14 +63,14 @@ Public Class frmReadBlock
             'Display the Block Data
             If rbHex.Checked = True Then
                 frmMain.RTB1.SelectionColor = Color.Black
-                frmMain.RTB1.SelectedText = "> Data Read at Start Block " & Right("00" & Hex(BlockNo), 2) & vbCrLf
+                frmMain.RTB1.SelectedText = "> Data Read at Start Block " & Microsoft.VisualBasic.Right("00" & Hex(BlockNo), 2) & vbCrLf
                 frmMain.RTB1.SelectedText = "> Number of Bytes Read: " & txtNumread.Text & vbLf
                 frmMain.RTB1.SelectedText = ">> Hex Mode: " & message & vbCrLf
             Else
 
                 If rbASC.Checked = True Then
                     frmMain.RTB1.SelectionColor = Color.Black
-                    frmMain.RTB1.SelectedText = "> Data Read at Start Block " & Right("00" & Hex(BlockNo), 2) & vbCrLf
+                    frmMain.RTB1.SelectedText = "> Data Read at Start Block " & Microsoft.VisualBasic.Right("00" & Hex(BlockNo), 2) & vbCrLf
                     frmMain.RTB1.SelectedText = "> Number of Bytes Read: " & txtNumread.Text & vbCrLf
                     frmMain.RTB1.SelectedText = ">> ASCII Mode: " & message & vbCrLf
                 End If

@@ -38,7 +38,7 @@ Public Class frmSetOP
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, 0, hCard, Protocol)
 
         PICCOP = SetPICCOP()
-        SetpiccOP(PICCOP)
+        ACR122UReader.SetpiccOP(PICCOP)
 
         ' On failure the form hides and returns before the reconnects below, so the handle stays
         ' in DIRECT mode.
