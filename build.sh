@@ -1,0 +1,27 @@
+#!/usr/bin/env bash
+# Builds the stand-ins (stubs/) and every program, then runs all tests under Mono; the last line is
+# "N passed, N failed". The forms need an X display: without DISPLAY it runs under xvfb-run.
+set -euo pipefail
+cd "$(dirname "$0")"
+if [ -z "${DISPLAY:-}" ]; then exec xvfb-run -a -s "-screen 0 1280x1024x24" "$0" "$@"; fi
+make -s -C stubs
+dotnet build -nologo -v q ACR122UPrograms.sln
+(cd 003_ACR122UTool/src/Help && chmcmd-3.2.2 ACR122UTool.hhp >/dev/null)
+
+packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
+runner=$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
+export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all
+WINSCARD_FIELD=$(mktemp -d)
+export WINSCARD_FIELD
+log=$(mktemp)
+for tests in tests/*/bin/Debug/*.Tests.dll; do
+    mono "$runner" "$tests" -parallel none 2>&1 | tee -a "$log" || true
+done
+rm -rf "$WINSCARD_FIELD"
+# xunit's summary lines read "Total: N, Errors: N, Failed: N, Skipped: N"
+read -r total errors failed < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\).*/\1 \2 \3/p' "$log" |
+    awk '{t += $1; e += $2; f += $3} END {print t + 0, e + 0, f + 0}')
+rm -f "$log"
+failed=$((failed + errors))
+echo "$((total - failed)) passed, $failed failed"
+[ "$total" -gt 0 ] && [ "$failed" -eq 0 ]

@@ -1,0 +1,26 @@
+#!/usr/bin/env bash
+# Builds and starts one program under Mono with the stand-ins in stubs/:
+#   ./start.sh ACR122UTool | SmartPoster | NFCDevice | CinemaEntrance
+set -euo pipefail
+cd "$(dirname "$0")"
+case "${1:-}" in
+    ACR122UTool) dir=003_ACR122UTool ;;
+    NFCDevice) dir=004_NFCDevice ;;
+    SmartPoster) dir=005_SmartPoster ;;
+    CinemaEntrance) dir=001_CinemaEntrance ;;
+    *) echo "usage: $0 ACR122UTool|SmartPoster|NFCDevice|CinemaEntrance" >&2; exit 2 ;;
+esac
+make -s -C stubs
+dotnet build -nologo -v q "$dir/src/$1.vbproj"
+out=$PWD/$dir/src/bin/Debug
+# Under Mono, Image.FromFile("Images\Part\x.jpg") finds only a file whose name holds the
+# backslashes, and the help file is looked for as "<folder>\\ACR122UTool.chm".
+for f in "$dir"/src/Images/*/*; do
+    [ -e "$f" ] && cp "$f" "$out/${f#"$dir/src/"}" && cp "$f" "$out/$(echo "${f#"$dir/src/"}" | tr / '\\')"
+done
+if [ "$1" = ACR122UTool ]; then
+    (cd "$dir/src/Help" && chmcmd-3.2.2 ACR122UTool.hhp >/dev/null)
+    cp "$out/ACR122UTool.chm" "$out/../Debug\\\\ACR122UTool.chm"
+fi
+cd "$out"
+LD_LIBRARY_PATH="$PWD/../../../../stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all exec mono "$1.exe"
