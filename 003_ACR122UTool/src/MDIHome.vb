@@ -19,6 +19,16 @@ Public Class MDIHome
         tsBAbout.ImageIndex = 5
         tsBAbout.ImageTransparentColor = Color.Transparent
 
+        AddHandler Application.Idle, AddressOf EnableAfterModal
+    End Sub
+
+    ''' <summary>
+    ''' The dialogs end by hiding themselves; Mono then leaves this window disabled, where Windows
+    ''' enables it again.
+    ''' </summary>
+    Private Sub EnableAfterModal(ByVal sender As Object, ByVal e As EventArgs)
+        If IsDisposed OrElse Enabled Then Exit Sub
+        If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f.Visible) Then Enabled = True
     End Sub
 
     Private Sub ToolStrip1_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked

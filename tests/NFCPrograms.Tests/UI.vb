@@ -30,8 +30,8 @@ Public Module UI
     ''' <summary>
     ''' The next time a visible form of type T is open, runs action on it once.
     ''' </summary>
-    Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T))
-        OnNext(Function(f) TypeOf f Is T, Sub(f) action(DirectCast(f, T)))
+    Public Sub WhenShown(Of T As Form)(ByVal action As Action(Of T), Optional ByVal also As Func(Of T, Boolean) = Nothing)
+        OnNext(Function(f) TypeOf f Is T AndAlso (also Is Nothing OrElse also(DirectCast(f, T))), Sub(f) action(DirectCast(f, T)))
     End Sub
 
     ''' <summary>
@@ -62,12 +62,26 @@ Public Module UI
     End Sub
 
     ''' <summary>
-    ''' Lets the message loop run for a while.
+    ''' Clicks a button or menu item of a window, then lets the message loop go idle.
+    ''' </summary>
+    Public Sub Click(ByVal button As Button)
+        button.PerformClick()
+        Pump(20)
+    End Sub
+
+    Public Sub Click(ByVal item As ToolStripItem)
+        item.PerformClick()
+        Pump(20)
+    End Sub
+
+    ''' <summary>
+    ''' Lets the message loop run for a while, going idle as the program's main loop does.
     ''' </summary>
     Public Sub Pump(ByVal milliseconds As Integer)
         Dim until As Date = Date.Now.AddMilliseconds(milliseconds)
         Do
             Application.DoEvents()
+            Application.RaiseIdle(EventArgs.Empty)
             Thread.Sleep(10)
         Loop While Date.Now < until
     End Sub
