@@ -23,12 +23,15 @@ Public Class MDIHome
     End Sub
 
     ''' <summary>
-    ''' The dialogs end by hiding themselves; Mono then leaves this window disabled, where Windows
-    ''' enables it again.
+    ''' The dialogs end by hiding themselves; Mono then leaves this window and its child windows
+    ''' disabled, where Windows enables them again.
     ''' </summary>
     Private Sub EnableAfterModal(ByVal sender As Object, ByVal e As EventArgs)
-        If IsDisposed OrElse Enabled Then Exit Sub
-        If Not Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f.Visible) Then Enabled = True
+        If IsDisposed OrElse Application.OpenForms.Cast(Of Form)().Any(Function(f) f.Modal AndAlso f.Visible) Then Exit Sub
+        Enabled = True
+        For Each child As Form In MdiChildren
+            child.Enabled = True
+        Next
     End Sub
 
     Private Sub ToolStrip1_ItemClicked(ByVal sender As Object, ByVal e As ToolStripItemClickedEventArgs) Handles ToolStrip1.ItemClicked
