@@ -35,6 +35,7 @@ static struct { int used, ctx, reader, direct, sector; } cards[MAXCARD];
 static struct {
     unsigned char keys[2][6];
     unsigned char picc_op, led, antenna_off;
+    char answering[900]; /* the frame this reader took and has not answered yet */
 } readers[NREADERS] = {{.picc_op = 0xFF}, {.picc_op = 0xFF}};
 static pthread_mutex_t lock = PTHREAD_MUTEX_INITIALIZER;
 
@@ -152,6 +153,19 @@ static void send_frame(int reader, const unsigned char *data, int len)
     fwrite(data, 1, len, f);
     fclose(f);
     rename(tmp, name);
+    /* The initiator's exchange ends when the target has taken the frame and answered it (its next
+       command), or after two seconds each when nobody does. */
+    char busy[900];
+    const char *slash = strrchr(name, '/');
+    snprintf(busy, sizeof busy, "%.*s/.busy-%s", (int)(slash - name), name, slash + 1);
+    for (int waited = 0; waited < 4000 && (access(name, F_OK) == 0 || access(busy, F_OK) == 0);
+         waited += 10) {
+        if (waited == 2000 && access(name, F_OK) == 0)
+            break;
+        pthread_mutex_unlock(&lock);
+        usleep(10000);
+        pthread_mutex_lock(&lock);
+    }
 }
 
 static int by_name(const struct dirent **a, const struct dirent **b)
@@ -172,16 +186,16 @@ static int take_frame(int reader, unsigned char *buf, int cap)
         const char *d = list[i]->d_name;
         size_t dl = strlen(d), ml = strlen(mine);
         if (found < 0 && d[0] != '.' && !(dl > ml && strcmp(d + dl - ml, mine) == 0)) {
-            char path[900], claimed[900];
+            char path[900], *claimed = readers[reader].answering;
             snprintf(path, sizeof path, "%s/%s", air, d);
-            snprintf(claimed, sizeof claimed, "%s/.taken-%d", field_dir(), (int)getpid());
+            snprintf(claimed, sizeof readers[reader].answering, "%s/.busy-%s", air, d);
             if (rename(path, claimed) == 0) {
                 FILE *f = fopen(claimed, "rb");
                 found = f ? (int)fread(buf, 1, cap, f) : 0;
                 if (f)
                     fclose(f);
-                unlink(claimed);
-            }
+            } else
+                claimed[0] = 0;
         }
         free(list[i]);
     }
@@ -398,6 +412,10 @@ static int pn532(int h, const unsigned char *in, int len, unsigned char *out)
 static int dispatch(int h, const unsigned char *in, int len, unsigned char *out)
 {
     int r = cards[h].reader;
+    if (readers[r].answering[0]) {
+        unlink(readers[r].answering);
+        readers[r].answering[0] = 0;
+    }
     if (len >= 5 && in[0] == 0xFF && in[1] == 0x00) {
         if (in[2] == 0x48)
             return put(out, (const unsigned char *)"ACR122U201", 10);

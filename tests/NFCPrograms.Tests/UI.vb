@@ -1,30 +1,55 @@
 Imports System.Threading
 
 ''' <summary>
-''' Runs a test's body on its own STA thread, as the program's UI thread: the default form
-''' instances (My.Forms) belong to one thread each, so every test starts with fresh forms. Modal
-''' dialogs and message boxes that the body opens are answered from a timer on that thread.
+''' Runs each test's body on one STA thread, as the program's UI thread (Mono's WinForms posts
+''' background work back to the first thread that made a window). After each test, every form and
+''' every default form instance (My.Forms) is disposed, so that the next test starts with fresh
+''' forms. Modal dialogs and message boxes that a body opens are answered from a timer.
 ''' </summary>
 Public Module UI
 
     Public ReadOnly Field As String = Environment.GetEnvironmentVariable("WINSCARD_FIELD")
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)()
+    Private uiThread As Thread
 
     Public Sub Run(ByVal body As Action)
+        If uiThread Is Nothing Then
+            uiThread = New Thread(Sub()
+                                      For Each item As Action In work.GetConsumingEnumerable()
+                                          item()
+                                      Next
+                                  End Sub) With {.IsBackground = True}
+            uiThread.SetApartmentState(ApartmentState.STA)
+            uiThread.Start()
+        End If
         Dim failure As Exception = Nothing
-        Dim thread As New Thread(Sub()
-                                     Try
-                                         body()
-                                     Catch ex As Exception
-                                         failure = ex
-                                     End Try
-                                     For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                         f.Dispose()
-                                     Next
-                                 End Sub)
-        thread.SetApartmentState(ApartmentState.STA)
-        thread.Start()
-        If Not thread.Join(120000) Then Throw New TimeoutException("The test's UI thread did not finish.")
+        Dim done As New ManualResetEventSlim()
+        work.Add(Sub()
+                     Try
+                         body()
+                     Catch ex As Exception
+                         failure = ex
+                     Finally
+                         DisposeForms()
+                         done.Set()
+                     End Try
+                 End Sub)
+        If Not done.Wait(120000) Then Throw New TimeoutException("The test's UI thread did not finish.")
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+
+    Private Sub DisposeForms()
+        For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+            f.Dispose()
+        Next
+        For Each program In AppDomain.CurrentDomain.GetAssemblies().Where(Function(a) a.EntryPoint IsNot Nothing AndAlso Not a.GetName().Name.StartsWith("xunit"))
+            Dim myProject = program.GetTypes().FirstOrDefault(Function(t) t.Name = "MyProject")
+            If myProject Is Nothing Then Continue For
+            Dim forms = myProject.GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+            For Each p In forms.GetType().GetProperties().Where(Function(x) GetType(Form).IsAssignableFrom(x.PropertyType))
+                p.SetValue(forms, Nothing)
+            Next
+        Next
     End Sub
 
     ''' <summary>
