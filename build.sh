@@ -14,14 +14,18 @@ export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MON
 WINSCARD_FIELD=$(mktemp -d)
 export WINSCARD_FIELD
 log=$(mktemp)
+runs=0
 for tests in tests/*/bin/Debug/*.Tests.dll; do
+    runs=$((runs + 1))
     mono "$runner" "$tests" -parallel none 2>&1 | tee -a "$log" || true
 done
 rm -rf "$WINSCARD_FIELD"
 # xunit's summary lines read "Total: N, Errors: N, Failed: N, Skipped: N"
 read -r total errors failed < <(sed -n 's/.*Total: \([0-9]*\), Errors: \([0-9]*\), Failed: \([0-9]*\).*/\1 \2 \3/p' "$log" |
     awk '{t += $1; e += $2; f += $3} END {print t + 0, e + 0, f + 0}')
+# a run that ended without its summary line counts as one failure
+summaries=$(grep -c 'Total: [0-9]*, Errors:' "$log" || true)
+failed=$((failed + errors + runs - summaries))
 rm -f "$log"
-failed=$((failed + errors))
-echo "$((total - failed)) passed, $failed failed"
+echo "$((total - failed < 0 ? 0 : total - failed)) passed, $failed failed"
 [ "$total" -gt 0 ] && [ "$failed" -eq 0 ]

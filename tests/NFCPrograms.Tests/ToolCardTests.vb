@@ -75,7 +75,7 @@ Public Class ToolCardTests
     Public Sub LoadKeysAndAuthenticateWithKeyAOrB()
         Run(Sub()
                 OpenCard("mifare1k")
-                Assert.True(Forms.frmCC.Visible)
+                Assert.True(Forms.frmCC.Visible, Log)
                 LoadKey(0, "FFFFFFFFFFFF")
                 LoadKey(1, "A0A1A2A3A4A5")
                 Assert.Contains("< FF 82 00 01 06 A0 A1 A2 A3 A4 A5", Log)

@@ -23,6 +23,7 @@ Public Class ToolPeerToPeerTests
         Run(Sub()
                 Dim home = Start()
                 Click(home.NFCPeerToPeerToolStripMenuItem)
+                Pump(300)
                 Dim initiator = Forms.frmActive, target = Forms.frmPassive
                 Assert.True(initiator.Visible AndAlso target.Visible)
                 Assert.Same(home, target.MdiParent)
@@ -60,12 +61,14 @@ Public Class ToolPeerToPeerTests
         Run(Sub()
                 Dim home = Start()
                 Click(home.NFCPeerToPeerToolStripMenuItem)
+                Pump(300)
                 Dim target = Forms.frmPassive
+                Assert.True(target.Visible)
                 target.cbReader.SelectedIndex = 1
                 Click(target.btnConnect)
                 Click(target.btnPassive)
                 Assert.False(target.btnPassive.Enabled)
-                Assert.True(target.Button1.Enabled)
+                Assert.True(target.Button1.Enabled, Log)
 
                 Click(target.Button1)
                 Assert.False(target.Button1.Enabled)
@@ -73,7 +76,7 @@ Public Class ToolPeerToPeerTests
                 ' device with an empty length frame and an empty data frame.
                 IO.File.WriteAllBytes(IO.Path.Combine(Field, "air", "0000-test-a"), New Byte() {0})
                 IO.File.WriteAllBytes(IO.Path.Combine(Field, "air", "0000-test-b"), New Byte() {})
-                Assert.True(WaitFor(Function() target.btnReset.Enabled, 10000))
+                Assert.True(WaitFor(Function() target.btnReset.Enabled, 10000), "busy=" & target.BackgroundWorker1.IsBusy & " air=" & String.Join(",", IO.Directory.GetFileSystemEntries(IO.Path.Combine(Field, "air"))) & Log)
                 Assert.True(target.btnPassive.Enabled)
 
                 Click(target.btnReset)

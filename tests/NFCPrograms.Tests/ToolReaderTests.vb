@@ -20,7 +20,7 @@ Public Class ToolReaderTests
     Friend Shared Function Start() As MDIHome
         Dim home As MDIHome = Forms.MDIHome
         home.Show()
-        Pump(100)
+        Pump(300)
         Return home
     End Function
 

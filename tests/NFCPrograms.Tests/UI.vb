@@ -15,6 +15,7 @@ Public Module UI
     Public Sub Run(ByVal body As Action)
         If uiThread Is Nothing Then
             uiThread = New Thread(Sub()
+                                      SynchronizationContext.SetSynchronizationContext(New WindowsFormsSynchronizationContext())
                                       For Each item As Action In work.GetConsumingEnumerable()
                                           item()
                                       Next
@@ -34,11 +35,25 @@ Public Module UI
                          done.Set()
                      End Try
                  End Sub)
-        If Not done.Wait(120000) Then Throw New TimeoutException("The test's UI thread did not finish.")
+        If Not done.Wait(120000) Then
+            Throw New TimeoutException("The test's UI thread did not finish; open: " &
+                String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & If(f.Visible, "+", "-"))))
+        End If
         If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
     End Sub
 
+    <Runtime.InteropServices.DllImport("winscard.dll")>
+    Private Function SCardReleaseContext(ByVal hContext As Integer) As Integer
+    End Function
+
+    ''' <summary>
+    ''' Ends the test as the end of the program's process would: every form goes, and every PC/SC
+    ''' context that the stand-in handed out (numbered from &amp;H1000) is released with its handles.
+    ''' </summary>
     Private Sub DisposeForms()
+        For context As Integer = &H1000 To &H103F
+            SCardReleaseContext(context)
+        Next
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             f.Dispose()
         Next
