@@ -14,10 +14,15 @@ export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MON
 WINSCARD_FIELD=$(mktemp -d)
 export WINSCARD_FIELD
 log=$(mktemp)
+# the programs load Images\Part\x from the working folder: under Mono only a file named so,
+# backslashes and all, is found
+for f in 00*/src/Images/*/*; do
+    cp "$f" "tests/NFCPrograms.Tests/bin/Debug/$(echo "${f#*/src/}" | tr / '\\')"
+done
 runs=0
 for tests in tests/*/bin/Debug/*.Tests.dll; do
     runs=$((runs + 1))
-    mono "$runner" "$tests" -parallel none 2>&1 | tee -a "$log" || true
+    (cd "$(dirname "$tests")" && mono "$runner" "$(basename "$tests")" -parallel none) 2>&1 | tee -a "$log" || true
 done
 rm -rf "$WINSCARD_FIELD"
 # xunit's summary lines read "Total: N, Errors: N, Failed: N, Skipped: N"

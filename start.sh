@@ -16,7 +16,7 @@ out=$PWD/$dir/src/bin/Debug
 # Under Mono, Image.FromFile("Images\Part\x.jpg") finds only a file whose name holds the
 # backslashes, and the help file is looked for as "<folder>\\ACR122UTool.chm".
 for f in "$dir"/src/Images/*/*; do
-    [ -e "$f" ] && cp "$f" "$out/${f#"$dir/src/"}" && cp "$f" "$out/$(echo "${f#"$dir/src/"}" | tr / '\\')"
+    [ -e "$f" ] && cp "$f" "$out/$(echo "${f#"$dir/src/"}" | tr / '\\')"
 done
 if [ "$1" = ACR122UTool ]; then
     (cd "$dir/src/Help" && chmcmd-3.2.2 ACR122UTool.hhp >/dev/null)

@@ -47,21 +47,6 @@ Public Class ToolReaderTests
         Return home
     End Function
 
-    ''' <summary>
-    ''' Chooses a file name in Mono's save dialog and saves, or cancels it when path is Nothing.
-    ''' </summary>
-    Friend Shared Sub SaveAs(ByVal path As String)
-        WhenShown(Of Form)(Sub(f)
-                               Dim buttons = f.Controls.OfType(Of Button)()
-                               If path Is Nothing Then
-                                   buttons.First(Function(b) b.Text = "Cancel").PerformClick()
-                               Else
-                                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = path
-                                   buttons.First(Function(b) b.Text = "Save").PerformClick()
-                               End If
-                           End Sub, Function(f) f.Text = "Save File")
-    End Sub
-
     <Fact>
     Public Sub StartShowsLogToolbarStatusAndClock()
         Run(Sub()

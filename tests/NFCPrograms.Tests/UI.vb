@@ -102,16 +102,36 @@ Public Module UI
     End Sub
 
     ''' <summary>
-    ''' Clicks a button or menu item of a window, then lets the message loop go idle.
+    ''' Clicks a control (a button, or a picture or label that serves as one) or a menu item of a
+    ''' window, then lets the message loop go idle.
     ''' </summary>
-    Public Sub Click(ByVal button As Button)
-        button.PerformClick()
+    Public Sub Click(ByVal control As Control)
+        If TypeOf control Is Button Then
+            DirectCast(control, Button).PerformClick()
+        Else
+            GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(control, New Object() {EventArgs.Empty})
+        End If
         Pump(20)
     End Sub
 
     Public Sub Click(ByVal item As ToolStripItem)
         item.PerformClick()
         Pump(20)
+    End Sub
+
+    ''' <summary>
+    ''' Chooses a file name in Mono's save dialog and saves, or cancels it when path is Nothing.
+    ''' </summary>
+    Public Sub SaveAs(ByVal path As String)
+        WhenShown(Of Form)(Sub(f)
+                               Dim buttons = f.Controls.OfType(Of Button)()
+                               If path Is Nothing Then
+                                   buttons.First(Function(b) b.Text = "Cancel").PerformClick()
+                               Else
+                                   f.Controls.OfType(Of ComboBox)().First(Function(c) c.Text = "").Text = path
+                                   buttons.First(Function(b) b.Text = "Save").PerformClick()
+                               End If
+                           End Sub, Function(f) f.Text = "Save File")
     End Sub
 
     ''' <summary>
@@ -137,4 +157,44 @@ Public Module UI
         If kind IsNot Nothing Then IO.File.WriteAllBytes(IO.Path.Combine(Field, kind), New Byte() {})
     End Sub
 
+    ''' <summary>
+    ''' Drops frames into the field by hand, as another NFC device would send them.
+    ''' </summary>
+    Public Sub DropFrames(ParamArray frames()() As Byte)
+        For i As Integer = 0 To frames.Length - 1
+            IO.File.WriteAllBytes(IO.Path.Combine(Field, "air", "0000-test-" & i.ToString("D3")), frames(i))
+        Next
+    End Sub
+
 End Module
+
+''' <summary>
+''' Plays the other NFC device: takes, in order, the frames that arrive in the field until disposed.
+''' </summary>
+Public Class FrameCatcher
+    Implements IDisposable
+
+    Public ReadOnly Frames As New List(Of Byte())
+    Private running As Boolean = True
+    Private ReadOnly taker As Thread
+
+    Public Sub New()
+        taker = New Thread(Sub()
+                               Do While running
+                                   For Each frame In IO.Directory.GetFiles(IO.Path.Combine(Field, "air")).Where(Function(f) Not IO.Path.GetFileName(f).StartsWith(".")).OrderBy(Function(f) f)
+                                       SyncLock Frames
+                                           Frames.Add(IO.File.ReadAllBytes(frame))
+                                       End SyncLock
+                                       IO.File.Delete(frame)
+                                   Next
+                                   Thread.Sleep(10)
+                               Loop
+                           End Sub)
+        taker.Start()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        running = False
+        taker.Join()
+    End Sub
+End Class
