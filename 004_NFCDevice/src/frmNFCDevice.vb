@@ -617,7 +617,7 @@ Friend Class frmNFCDevice
             SendBuff(0) = &HFF
             SendBuff(1) = &HD6
             SendBuff(2) = &H0
-            SendBuff(3) = CInt("&H" & BlockNum)
+            SendBuff(3) = BlockNum
             SendBuff(4) = &H10
             For block = 0 To 15
                 ' data must not be empty, because Substring(0, 1) on an empty string throws. When
@@ -1298,7 +1298,7 @@ Friend Class frmNFCDevice
                     retCode = MemCardAccess(56)
                     If retCode <> 0 Then Exit Sub
                     ' Write cinema ad data
-                    retCode = MemCardWrite(38)
+                    retCode = MemCardWrite(56)
                     tbData.Text = data
                     DisplayOut("Received data: " & data, 1)
 
@@ -1573,6 +1573,7 @@ Friend Class frmNFCDevice
                     cmd.Parameters.Add(New MySqlParameter("?Addr", " "))
                     cmd.Parameters.Add(New MySqlParameter("?Movie", "Max Payne"))
                     cmd.Parameters.Add(New MySqlParameter("?ReceiptNum", MySqlDbType.Int32))
+                    cmd.Parameters("?ReceiptNum").Direction = ParameterDirection.Output
 
                     cmd.Connection = con
                     con.Open()

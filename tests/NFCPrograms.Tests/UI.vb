@@ -181,7 +181,7 @@ Public Class FrameCatcher
     Public Sub New()
         taker = New Thread(Sub()
                                Do While running
-                                   For Each frame In IO.Directory.GetFiles(IO.Path.Combine(Field, "air")).Where(Function(f) Not IO.Path.GetFileName(f).StartsWith(".")).OrderBy(Function(f) f)
+                                   For Each frame In IO.Directory.GetFiles(IO.Path.Combine(Field, "air")).Where(Function(f) Not IO.Path.GetFileName(f).StartsWith(".") AndAlso Not IO.Path.GetFileName(f).StartsWith("0000-test")).OrderBy(Function(f) f)
                                        SyncLock Frames
                                            Frames.Add(IO.File.ReadAllBytes(frame))
                                        End SyncLock
