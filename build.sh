@@ -12,7 +12,9 @@ packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //'
 runner=$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
 export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all
 WINSCARD_FIELD=$(mktemp -d)
-export WINSCARD_FIELD
+mkdir -p "$WINSCARD_FIELD/air"
+# the cinema_data login that db/setup.sh made
+export WINSCARD_FIELD CINEMA_DB_USER=${CINEMA_DB_USER:-cinema} CINEMA_DB_PASSWORD=${CINEMA_DB_PASSWORD:-cinema}
 log=$(mktemp)
 # the programs load Images\Part\x from the working folder: under Mono only a file named so,
 # backslashes and all, is found

@@ -65,6 +65,7 @@ Public Class LogIn
                         ' here and is caught as a system exception.
                         cmd.Parameters.Add(New MySqlParameter("?ReceiptNum", Convert.ToInt32(frmCinemaEntrance.ReceiptNum(i))))
                         cmd.Parameters.Add(New MySqlParameter("?Result", MySqlDbType.Int32))
+                        cmd.Parameters("?Result").Direction = ParameterDirection.Output
 
                         cmd.Connection = conn
 

@@ -79,7 +79,7 @@ Public Module UI
     ''' </summary>
     Public Function AnswerMessage() As Text.StringBuilder
         Dim said As New Text.StringBuilder()
-        OnNext(Function(f) f.GetType().Name = "MessageBoxForm",
+        OnNext(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.DialogResult = DialogResult.None,
                Sub(f)
                    said.Append(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
                    f.DialogResult = DialogResult.OK
