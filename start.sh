@@ -1,14 +1,21 @@
 #!/usr/bin/env bash
 # Builds and starts one program under Mono with the stand-ins in stubs/:
 #   ./start.sh ACR122UTool | SmartPoster | NFCDevice | CinemaEntrance
+#   ./start.sh myActiveX "FF CA 00 00 00" 5 6      (the example host of 002's class)
 set -euo pipefail
 cd "$(dirname "$0")"
+stubs=$PWD/stubs/lib
 case "${1:-}" in
+    myActiveX)
+        shift
+        make -s -C stubs
+        dotnet build -nologo -v q 002_myActiveX/example/myActiveXExample.csproj >/dev/null
+        LD_LIBRARY_PATH="$stubs" exec mono 002_myActiveX/example/bin/Debug/myActiveXExample.exe "$@" ;;
     ACR122UTool) dir=003_ACR122UTool ;;
     NFCDevice) dir=004_NFCDevice ;;
     SmartPoster) dir=005_SmartPoster ;;
     CinemaEntrance) dir=001_CinemaEntrance ;;
-    *) echo "usage: $0 ACR122UTool|SmartPoster|NFCDevice|CinemaEntrance" >&2; exit 2 ;;
+    *) echo "usage: $0 ACR122UTool|SmartPoster|NFCDevice|CinemaEntrance|myActiveX" >&2; exit 2 ;;
 esac
 make -s -C stubs
 dotnet build -nologo -v q "$dir/src/$1.vbproj"
@@ -23,4 +30,4 @@ if [ "$1" = ACR122UTool ]; then
     cp "$out/ACR122UTool.chm" "$out/../Debug\\\\ACR122UTool.chm"
 fi
 cd "$out"
-LD_LIBRARY_PATH="$PWD/../../../../stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all exec mono "$1.exe"
+LD_LIBRARY_PATH="$stubs${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all exec mono "$1.exe"

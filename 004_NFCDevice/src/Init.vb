@@ -1,7 +1,8 @@
 ''' <summary>
 ''' The reader dialog that Initialize shows: lists the readers, connects the chosen one in direct
-''' mode into frmNFCDevice's hContext and hCard1, leaving it frmNFCDevice.cbReader's selected item, reads the firmware and sets the operating
-''' parameters. Closing it without connecting leaves the reader unconnected.
+''' mode into frmNFCDevice's hContext and hCard1, leaving it frmNFCDevice.cbReader's selected item,
+''' reads the firmware and sets the operating parameters. Closing it without connecting leaves the
+''' reader unconnected.
 ''' </summary>
 Public Class Init
     Inherits System.Windows.Forms.Form
