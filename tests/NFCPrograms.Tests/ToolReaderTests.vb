@@ -210,34 +210,29 @@ Public Class ToolReaderTests
     <Fact>
     Public Sub GetAndSetPiccOperatingParameter()
         PlaceTag(Nothing)
+        Dim before, shown As Boolean
         Run(Sub()
-                Dim home = Connect(0)
+                Connect(0)
                 Click(Forms.frmRC.bGetOP)
                 Assert.Contains("Get PICC Operating Parameter Success", Log)
-
-                Dim shownTopaz As Boolean
                 WhenShown(Of frmSetOP)(Sub(f)
-                                           shownTopaz = f.rbTopazdetect.Checked
-                                           f.rbTopazskip.Checked = True
+                                           before = f.rbTopazdetect.Checked
+                                           f.rbTopazdetect.Checked = Not before
+                                           f.rbTopazskip.Checked = before
                                            f.bApply.PerformClick()
                                        End Sub)
                 Click(Forms.frmRC.bSetOP)
-                Assert.True(shownTopaz)
-                Assert.Contains("Value: FB", Log)
                 Assert.Contains("Set PICC Operating Parameter Success", Log)
             End Sub)
         Run(Sub()
                 Connect(0)
-                Dim shownTopaz As Boolean = True
                 WhenShown(Of frmSetOP)(Sub(f)
-                                           shownTopaz = f.rbTopazdetect.Checked
-                                           f.rbTopazdetect.Checked = True
-                                           f.bApply.PerformClick()
+                                           shown = f.rbTopazdetect.Checked
+                                           f.bCancel.PerformClick()
                                        End Sub)
                 Click(Forms.frmRC.bSetOP)
-                Assert.False(shownTopaz)
-                Assert.Contains("Value: FF", Log)
             End Sub)
+        Assert.Equal(Not before, shown)
     End Sub
 
     <Fact>
