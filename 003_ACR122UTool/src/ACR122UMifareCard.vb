@@ -5,11 +5,8 @@
 ''' </summary>
 Public Module ACR122UMifareCard
 
-    Private Sub Send(ByVal recvLength As Integer, ByVal command() As Byte)
-        frmMain.ClearBuffers()
-        command.CopyTo(Sendbuff, 0)
-        SendLen = command.Length
-        RecvLen = recvLength
+    Friend Sub Send(ByVal recvLength As Integer, ByVal command() As Byte)
+        ACR122UReader.Fill(recvLength, command)
         frmMain.SendBuff_String()
         frmMain.Transmit()
     End Sub

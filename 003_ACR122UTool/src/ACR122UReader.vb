@@ -5,7 +5,10 @@
 ''' </summary>
 Public Module ACR122UReader
 
-    Private Sub Fill(ByVal recvLength As Integer, ByVal ParamArray command() As Byte)
+    ''' <summary>
+    ''' Clears both buffers and puts the command in Sendbuff, its length in SendLen.
+    ''' </summary>
+    Friend Sub Fill(ByVal recvLength As Integer, ByVal ParamArray command() As Byte)
         frmMain.ClearBuffers()
         command.CopyTo(Sendbuff, 0)
         SendLen = command.Length

@@ -50,19 +50,11 @@ Public Class frmLoadAuth
         frmMain.RTB1.SelectedText = vbCrLf & "ACR122U Load Authentication Keys" & vbCrLf
         frmMain.RTB1.Select(frmMain.RTB1.Text.Length, 0)
 
-        frmMain.ClearBuffers()
-        Sendbuff(0) = &HFF
-        Sendbuff(1) = &H82
-        Sendbuff(2) = &H0
-        Sendbuff(3) = CByte(cmbKeyNum.SelectedIndex)
-        Sendbuff(4) = &H6
+        Dim command() As Byte = {&HFF, &H82, &H0, CByte(cmbKeyNum.SelectedIndex), &H6, 0, 0, 0, 0, 0, 0}
         For i As Integer = 0 To 5
-            Sendbuff(5 + i) = CByte("&H" & Mid(txtKey.Text, i * 2 + 1, 2))
+            command(5 + i) = CByte("&H" & Mid(txtKey.Text, i * 2 + 1, 2))
         Next
-        SendLen = 11
-        RecvLen = 2
-        frmMain.SendBuff_String()
-        frmMain.Transmit()
+        ACR122UMifareCard.Send(2, command)
 
         If G_retCode = SCARD_S_SUCCESS Then
             If Recvbuff(0) = &H90 And Recvbuff(1) = &H0 Then
