@@ -10,7 +10,8 @@ dotnet build -nologo -v q ACR122UPrograms.sln
 
 packages=$(dotnet nuget locals global-packages -l | sed 's/^global-packages: //')
 runner=$packages/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe
-export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all
+export LD_LIBRARY_PATH="$PWD/stubs/lib${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all \
+    FONTCONFIG_FILE="$PWD/stubs/fonts.conf"
 WINSCARD_FIELD=$(mktemp -d)
 mkdir -p "$WINSCARD_FIELD/air"
 # the cinema_data login that db/setup.sh made

@@ -21,13 +21,14 @@ make -s -C stubs
 dotnet build -nologo -v q "$dir/src/$1.vbproj"
 out=$PWD/$dir/src/bin/Debug
 # Under Mono, Image.FromFile("Images\Part\x.jpg") finds only a file whose name holds the
-# backslashes, and the help file is looked for as "<folder>\\ACR122UTool.chm".
+# backslashes; the help's "<folder>\\ACR122UTool.chm" is found beside the exe through MONO_IOMAP.
 for f in "$dir"/src/Images/*/*; do
     [ -e "$f" ] && cp "$f" "$out/$(echo "${f#"$dir/src/"}" | tr / '\\')"
 done
 if [ "$1" = ACR122UTool ]; then
     (cd "$dir/src/Help" && chmcmd-3.2.2 ACR122UTool.hhp >/dev/null)
-    cp "$out/ACR122UTool.chm" "$out/../Debug\\\\ACR122UTool.chm"
 fi
+# the forms were laid out for Windows' font metrics: stubs/fonts.conf gives Mono a font with them
+export FONTCONFIG_FILE=$PWD/stubs/fonts.conf
 cd "$out"
 LD_LIBRARY_PATH="$stubs${LD_LIBRARY_PATH:+:$LD_LIBRARY_PATH}" MONO_IOMAP=all exec mono "$1.exe"

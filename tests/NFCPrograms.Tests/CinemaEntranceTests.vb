@@ -151,6 +151,8 @@ Public Class CinemaEntranceTests
                 Assert.Contains("Program ready", IO.File.ReadAllText(path))
                 Click(entrance.btnClearLogs)
                 Assert.Equal("", entrance.rbOutput.Text)
+                ' the borderless form's only way out must lie inside it
+                Assert.True(entrance.ClientRectangle.Contains(entrance.btnClose.Bounds), entrance.btnClose.Bounds.ToString())
                 Click(entrance.btnClose)
                 Assert.True(entrance.IsDisposed)
             End Sub)

@@ -132,6 +132,8 @@ Public Class SmartPosterTests
                 Click(poster.btnResetApp)
                 Assert.True(shown)
                 Assert.True(poster.rbPoster.Checked)
+                ' the borderless form's only way out must lie inside it
+                Assert.True(poster.ClientRectangle.Contains(poster.btnClose.Bounds), poster.btnClose.Bounds.ToString())
                 Click(poster.btnClose)
                 Assert.True(poster.IsDisposed)
             End Sub)
