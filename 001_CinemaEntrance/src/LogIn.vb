@@ -53,10 +53,11 @@ Public Class LogIn
 
             sqlspfind = "uSP_find"
 
-            ' One uSP_find call per scanned receipt number. With numTickets at 0 the loop never
-            ' runs and Success keeps its previous value.
+            ' One uSP_find call per scanned receipt number, each on a connection of its own. With
+            ' numTickets at 0 the loop never runs and Success keeps its previous value.
             For i = 0 To (frmCinemaEntrance.numTickets - 1)
                 Try
+                    conn = New MySqlConnection(connString)
                     Using conn
                         cmd = New MySqlCommand()
                         cmd.CommandText = sqlspfind
@@ -85,8 +86,7 @@ Public Class LogIn
                     frmCinemaEntrance.Success = False
                     Exit For
                 End Try
-                ' Success is overwritten for each ticket, so after the loop it reflects only the
-                ' last one checked.
+                ' Success holds only while every ticket checked so far was redeemed.
                 If frmCinemaEntrance.Redeemed = 0 Then
                     MsgBox("Ticket with receipt number of " & frmCinemaEntrance.ReceiptNum(i).ToString & " does not exist or is already redeemed.")
                     frmCinemaEntrance.DisplayOut("Ticket with receipt number of " & frmCinemaEntrance.ReceiptNum(i).ToString & " does not exist or is already redeemed", 2)
@@ -94,7 +94,7 @@ Public Class LogIn
                 Else
                     MsgBox("Ticket with receipt number of " & frmCinemaEntrance.ReceiptNum(i).ToString & " is redeemed thank you! Please enter the cinema.")
                     frmCinemaEntrance.DisplayOut("Ticket with receipt number of " & frmCinemaEntrance.ReceiptNum(i).ToString & " is redeemed thank you! Please enter the cinema", 1)
-                    frmCinemaEntrance.Success = True
+                    If i = 0 Then frmCinemaEntrance.Success = True
                 End If
             Next
 

@@ -29,7 +29,7 @@ Public Class frmCinemaEntrance
     Const MYCAPTION As Integer = 2
 
     'Computer sleep function
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
     Protected Overrides Sub WndProc(ByRef msg As System.Windows.Forms.Message)
         'Allows us to move window from anywhere
@@ -255,7 +255,7 @@ Public Class frmCinemaEntrance
         SendBuff(1) = 0
         SendBuff(2) = 0
         SendBuff(3) = 0
-        SendBuff(4) = 1
+        SendBuff(4) = 4
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = 1
@@ -360,7 +360,9 @@ Public Class frmCinemaEntrance
         Dim procedure As String = String.Empty
         procedure = "uSP_find"
         For i = 0 To numTickets - 1
+            Redeemed = 0
             Try
+                sqlConnn = New MySqlConnection(sqlString)
                 Using sqlConnn
                     'Add parameter details
 
@@ -371,6 +373,7 @@ Public Class frmCinemaEntrance
 
                     sqlCom.Parameters.Add(New MySqlParameter("?ReceiptNum", Convert.ToInt32(ReceiptNum(i))))
                     sqlCom.Parameters.Add(New MySqlParameter("?Result", MySql.Data.MySqlClient.MySqlDbType.Int32))
+                    sqlCom.Parameters("?Result").Direction = ParameterDirection.Output
                     sqlCom.Connection = sqlConnn
                     sqlConnn.Open()
                     sqlCom.ExecuteNonQuery()

@@ -91,7 +91,7 @@ Public Class CinemaEntranceTests
 
     <Fact>
     Public Sub ActivateSendsDeviceTypeReadsReceiptsAndRedeemsThem()
-        Dim first = SellTicket(), second = SellTicket()
+        Dim first = SellTicket(), second = SellTicket(), third = SellTicket()
         Run(Sub()
                 Dim entrance = Start()
                 Dim curtain = entrance.ImgCurtain.BackgroundImage
@@ -99,15 +99,20 @@ Public Class CinemaEntranceTests
                 AnswerMessage()
                 Dim sent = Activate(entrance, {CByte(first), CByte(second)}, Sub(f) LogInAs(f, DbUser, DbPassword))
                 Assert.Equal(New Byte()() {New Byte() {&H11}}, sent)
+                ' the reader's length byte counts the data exchange's three command bytes too
+                Assert.Contains("FF 00 00 00 04 D4 40 01 11", entrance.rbOutput.Text)
                 Assert.Equal(2, entrance.numTickets)
                 Assert.Contains("Ticket with receipt number of " & first & " is redeemed thank you!", said.ToString())
                 Assert.Contains("Ticket with receipt number of " & second & " is redeemed thank you! Please enter the cinema", entrance.rbOutput.Text)
                 Assert.True(entrance.Success)
                 Assert.NotSame(curtain, entrance.ImgCurtain.BackgroundImage)
 
+                ' a redeemed ticket keeps its group out, though the group's last ticket is valid
                 said = AnswerMessage()
-                Activate(entrance, {CByte(first)}, Sub(f) LogInAs(f, DbUser, DbPassword))
+                Dim saidLast = AnswerMessage()
+                Activate(entrance, {CByte(first), CByte(third)}, Sub(f) LogInAs(f, DbUser, DbPassword))
                 Assert.Equal("Ticket with receipt number of " & first & " does not exist or is already redeemed.", said.ToString())
+                Assert.Contains("Ticket with receipt number of " & third & " is redeemed", saidLast.ToString())
                 Assert.False(entrance.Success)
             End Sub)
     End Sub
@@ -133,6 +138,12 @@ Public Class CinemaEntranceTests
                 said = AnswerMessage()
                 Activate(entrance, {CByte(ticket)}, Sub(f) LogInAs(f, DbUser, DbPassword))
                 Assert.Contains("is redeemed", said.ToString())
+
+                ' ConfirmTickets' own login fails: that lookup is not announced as the last redemption
+                AnswerMessage()
+                said = AnswerMessage()
+                entrance.ConfirmTickets()
+                Assert.Equal("Ticket does not exist or is already redeemed", said.ToString())
             End Sub)
     End Sub
 
