@@ -79,6 +79,8 @@ namespace myActiveX
                                    3,   //prefer to use T=0, T=1 protocol;
                                    ref hCard,
                                    ref hProtocol);
+            if (hResult != 0)
+                hCard = 0;
 
             return hCard;
         }
@@ -116,7 +118,7 @@ namespace myActiveX
             if (hResult != 0)
                 strResult = hResult.ToString();
             else
-                strResult = BitConverter.ToString(recvBuf).Replace("-", " ");
+                strResult = BitConverter.ToString(recvBuf, 0, recvLen).Replace("-", " ");
 
             return strResult;
         }

@@ -50,6 +50,8 @@ namespace myActiveX.Tests
             control.ConnectToReader(Reader);
             var uid = File.ReadAllBytes(Path.Combine(Field, "mifare1k")).Take(4);
             Assert.Equal(string.Join(" ", uid.Select(b => b.ToString("X2"))) + " 90 00", control.Transmit("FF CA 00 00 00", 5, 6));
+            // a shorter reply than the room given: only the bytes the card sent
+            Assert.Equal(string.Join(" ", uid.Select(b => b.ToString("X2"))) + " 90 00", control.Transmit("FF CA 00 00 00", 5, 16));
 
             PlaceTag(false);
             control = new CMyActiveX();
