@@ -168,7 +168,7 @@ Public Class frmActive
         Sendbuff(1) = &H0
         Sendbuff(2) = &H0
         Sendbuff(3) = &H0
-        Sendbuff(4) = &H1
+        Sendbuff(4) = &H4
         Sendbuff(5) = &HD4
         Sendbuff(6) = &H40
         Sendbuff(7) = &H1
@@ -195,12 +195,12 @@ Public Class frmActive
         Sendbuff(1) = &H0
         Sendbuff(2) = &H0
         Sendbuff(3) = &H0
-        Sendbuff(4) = intCount
+        Sendbuff(4) = intCount + 3
         Sendbuff(5) = &HD4
         Sendbuff(6) = &H40
         Sendbuff(7) = &H1
         For i = 0 To intCount - 1
-            Sendbuff(i + 8) = AscW(data(i))
+            Sendbuff(i + 8) = Asc(data(i))
         Next
 
         ' Eight header bytes come before the text, so 5 characters give SendLen 13. Empty text

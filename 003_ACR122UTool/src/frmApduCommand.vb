@@ -26,12 +26,12 @@ Public Class frmApduCommand
         Read_Data = Me.tDatain.Text
         'clear the data buffer
         frmMain.ClearBuffers()
-        ' Each pass parses one pair of hex digits, so "FFCA0000" gives four bytes; an empty box
-        ' skips the loop and sends zero bytes.
-        For i = 0 To CInt(Len(Me.tDatain.Text) / 2 - 1)
+        ' Each pass parses one pair of hex digits, so "FFCA0000" gives four bytes; an odd last digit
+        ' is dropped, and an empty box skips the loop and sends zero bytes.
+        For i = 0 To Len(Me.tDatain.Text) \ 2 - 1
             ACR122UGlobalVar.Sendbuff(i) = CByte(Integer.Parse(Mid(Read_Data, i * 2 + 1, 2), Globalization.NumberStyles.HexNumber))
         Next i
-        ACR122UGlobalVar.SendLen = CInt(Len(Me.tDatain.Text) / 2)
+        ACR122UGlobalVar.SendLen = Len(Me.tDatain.Text) \ 2
         ACR122UGlobalVar.RecvLen = &HFF
 
         frmMain.SendBuff_String()

@@ -43,14 +43,15 @@ Public Class frmDirectCommand
         frmMain.ClearBuffers()
 
         'Assign text data to sendbuff
-        For ctr = 0 To (Len(tDatain.Text) / 2) - 1
+        For ctr = 0 To (Len(tDatain.Text) \ 2) - 1
             ' Each pair of hex characters becomes one byte, so "1A2B" fills Sendbuff with &H1A,
             ' &H2B.
             Sendbuff(ctr) = CByte(Integer.Parse(Mid(DataIn, (ctr * 2 + 1), 2), System.Globalization.NumberStyles.HexNumber))
         Next
 
-        ' SendLen is half the character count, so 8 characters give 4 bytes.
-        SendLen = Len(tDatain.Text) / 2
+        ' SendLen is half the character count, so 8 characters give 4 bytes; an odd last digit is
+        ' dropped.
+        SendLen = Len(tDatain.Text) \ 2
         RecvLen = 255
         frmMain.SendBuff_String()
 
@@ -69,12 +70,9 @@ Public Class frmDirectCommand
         End If
 
         DataOut = ""
-        'get data from RecvBuff
-        For ctr = 0 To RecvLen - 1
-            ' Zero bytes are left out, so a reply byte of 00 never shows in the output.
-            If Recvbuff(ctr) <> 0 Then
-                DataOut = DataOut & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(ctr)), 2) & " "
-            End If
+        'get data from RecvBuff: the nBytesRet bytes that the reader returned
+        For ctr = 0 To nBytesRet - 1
+            DataOut = DataOut & Microsoft.VisualBasic.Right("00" & Hex(Recvbuff(ctr)), 2) & " "
         Next
         frmMain.RTB1.SelectionColor = Color.Black
         frmMain.RTB1.SelectedText = "> " & DataOut & vbCrLf

@@ -90,15 +90,14 @@ Public Class frmLEDBuzzer
 
         frmMsgPop.Hide()
 
-        ' On failure the dialog hides and returns before the reconnect sequence below, so that
-        ' sequence runs only after success.
+        ' On failure the dialog hides; the reconnect sequence below runs either way, so hCard is
+        ' shared again for the card commands.
         If (G_retCode <> SCARD_S_SUCCESS) Then
             frmMain.RTB1.SelectionColor = Color.Red
             frmMain.RTB1.SelectedText = GetScardErrMsg(G_retCode) & vbCrLf
             frmMain.RTB1.Select(frmMain.RTB1.Text.Length, 0)
             frmMain.RTB1.ScrollToCaret()
             Me.Hide()
-            Exit Sub
         Else
             frmMain.RTB1.SelectionColor = Color.Black
             frmMain.RTB1.SelectedText = "LED/Buzzer Success" & vbCrLf

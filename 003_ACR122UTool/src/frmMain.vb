@@ -512,6 +512,7 @@ Public Class frmMain
             RTB1.SelectedText = ModWinsCard.GetScardErrMsg(G_retCode) + System.Environment.NewLine
             RTB1.Select(RTB1.Text.Length, 0)
             RTB1.ScrollToCaret()
+            CardControl = G_retCode
             Exit Function
         Else
             Dim strSend As String = ""

@@ -19,7 +19,7 @@ Public Class frmReadPage
 
         ' Pads to two digits, so "4" becomes "04" and an empty box gives page 0.
         txtpageNo.Text = Microsoft.VisualBasic.Right("00" & txtpageNo.Text, 2)
-        If txtNumread.Text = "" Then
+        If Not Byte.TryParse(txtNumread.Text, Nothing) Then
             MsgBox("Input Number of Bytes to Read", MsgBoxStyle.Information, "Read Page")
             txtNumread.Focus()
             Exit Sub
@@ -30,7 +30,7 @@ Public Class frmReadPage
         frmMain.RTB1.SelectedText = vbCrLf & "ACR122U Read Page" & vbCrLf
         frmMain.RTB1.Select(frmMain.RTB1.Text.Length, 0)
         frmMain.RTB1.ScrollToCaret()
-        ' A count above 255 does not fit a Byte and raises an OverflowException.
+        ' The count was checked above to fit a Byte.
         Dim NumBlock As Byte = CInt(txtNumread.Text)
         ReadBinaryBlocks(BlockNo, NumBlock)
 

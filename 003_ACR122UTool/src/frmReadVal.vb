@@ -62,7 +62,7 @@ Public Class frmReadVal
 
     Private Sub txtblockNo_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtblockNo.KeyPress
         e.Handled = KeyVerify(Asc(e.KeyChar))
-        If Len(txtblockNo.Text) = 2 And e.Handled <> 8 And e.Handled <> 7 And e.Handled <> 13 Then txtblockNo.Text = ""
+        If Len(txtblockNo.Text) = 2 And (Asc(e.KeyChar) <> 8) And (Asc(e.KeyChar) <> 7) And (Asc(e.KeyChar) <> 13) Then txtblockNo.Text = ""
     End Sub
 
     Private Sub txtblockNo_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtblockNo.KeyUp

@@ -40,15 +40,14 @@ Public Class frmSetOP
         PICCOP = SetPICCOP()
         ACR122UReader.SetpiccOP(PICCOP)
 
-        ' On failure the form hides and returns before the reconnects below, so the handle stays
-        ' in DIRECT mode.
+        ' On failure the form hides; the reconnects below run either way, so the handle leaves
+        ' DIRECT mode.
         If G_retCode <> 0 Then
             frmMain.RTB1.SelectionColor() = Color.Red
             frmMain.RTB1.SelectedText = GetScardErrMsg(G_retCode) + vbNewLine
             frmMain.RTB1.Select(Len(frmMain.RTB1.Text), 0)
             frmMain.RTB1.ScrollToCaret()
             Me.Hide()
-            Exit Sub
         Else
             frmMain.RTB1.SelectionColor() = Color.Black
             ' Pads to two hex digits: 163 prints "A3", 5 prints "05".
@@ -157,8 +156,8 @@ Public Class frmSetOP
 
         '---first disconnect from the card---
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
-        '---then reconnect to the card now with DIRECT access---
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, 0, hCard, Protocol)
+        '---then reconnect to the card now with SHARED access---
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
 
     End Sub
 End Class

@@ -78,7 +78,7 @@ Public Class frmWriteBBlock
 
 
         e.Handled = KeyVerify(Asc(e.KeyChar))
-        If Len(txtblockNo.Text) = 2 And e.Handled <> 8 And e.Handled <> 7 And e.Handled <> 13 Then
+        If Len(txtblockNo.Text) = 2 And (Asc(e.KeyChar) <> 8) And (Asc(e.KeyChar) <> 7) And (Asc(e.KeyChar) <> 13) Then
             txtblockNo.Text = ""
         End If
 
@@ -130,7 +130,7 @@ Public Class frmWriteBBlock
         ' Hex mode accepts only 0-9 (top row or keypad), A-F and Backspace; ASCII mode is not
         ' filtered.
         If rbHex.Checked = True Then
-            If e.KeyValue >= 48 And e.KeyValue <= 57 Then
+            If e.KeyValue >= 48 And e.KeyValue <= 57 And Not e.Shift Then
                 e.SuppressKeyPress = False
             ElseIf e.KeyValue >= 65 And e.KeyValue <= 70 Then
                 e.SuppressKeyPress = False

@@ -119,7 +119,7 @@ Public Class frmWritePage
 
         ' Any key pressed while two digits are present clears the box, so the new entry replaces
         ' the old value.
-        If Len(tPage.Text) = 2 And e.Handled <> 8 And e.Handled <> 7 And e.Handled <> 13 Then
+        If Len(tPage.Text) = 2 And (Asc(e.KeyChar) <> 8) And (Asc(e.KeyChar) <> 7) And (Asc(e.KeyChar) <> 13) Then
             tPage.Text = ""
         End If
     End Sub
@@ -137,7 +137,7 @@ Public Class frmWritePage
             e.Handled = True
         End If
 
-        If Len(txtNumWrite.Text) = 2 And e.Handled <> 8 And e.Handled <> 7 And e.Handled <> 13 Then
+        If Len(txtNumWrite.Text) = 2 And (Asc(e.KeyChar) <> 8) And (Asc(e.KeyChar) <> 7) And (Asc(e.KeyChar) <> 13) Then
             txtNumWrite.Text = ""
         End If
     End Sub
@@ -173,7 +173,9 @@ Public Class frmWritePage
         ' wType is set before this call so the new limit uses the chosen mode.
         txtNumWrite_LostFocus(sender, e)
         txtdata.Focus()
-        txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3)) * 2
+        If txtNumWrite.Text <> "" Then
+            txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3)) * 2
+        End If
     End Sub
 
     Private Sub rbASC_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbASC.Click
@@ -182,7 +184,9 @@ Public Class frmWritePage
         txtdata.Text = ""
         txtNumWrite_LostFocus(sender, e)
         txtdata.Focus()
-        txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3))
+        If txtNumWrite.Text <> "" Then
+            txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3))
+        End If
     End Sub
 
     Private Sub frmWritePage_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
@@ -191,7 +195,9 @@ Public Class frmWritePage
         rbHex.Checked = True
         wType = 1
 
-        txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3)) * 2
+        If txtNumWrite.Text <> "" Then
+            txtdata.MaxLength = CInt(Mid(txtNumWrite.Text, 1, 3)) * 2
+        End If
         txtdata.Text = ""
         txtNumWrite.Text = "04"
     End Sub

@@ -170,7 +170,33 @@ Public Class ToolCardTests
                 Click(Forms.frmUltralight.bReadPage)
                 Assert.Contains("ABCDEFGH" & New String(ChrW(0), 8), Log)
 
+                ' a count past a byte, and an emptied count on a change of mode, are refused
+                ' without an exception
+                Dim failure As Exception = Nothing
+                Dim attempt = Sub(action As Action)
+                                  Try
+                                      action()
+                                  Catch ex As Exception
+                                      failure = ex
+                                  End Try
+                              End Sub
                 Dim said = AnswerMessage()
+                WhenShown(Of frmReadPage)(Sub(f)
+                                              f.txtNumread.Text = "300"
+                                              attempt(AddressOf f.bOk.PerformClick)
+                                              f.bCancel.PerformClick()
+                                          End Sub)
+                Click(Forms.frmUltralight.bReadPage)
+                Assert.Equal("Input Number of Bytes to Read", said.ToString())
+                WhenShown(Of frmWritePage)(Sub(f)
+                                               f.txtNumWrite.Text = ""
+                                               attempt(AddressOf f.rbHex.PerformClick)
+                                               f.bCancel.PerformClick()
+                                           End Sub)
+                Click(Forms.frmUltralight.bWritePage)
+                Assert.Null(failure)
+
+                said = AnswerMessage()
                 WhenShown(Of frmWritePage)(Sub(f)
                                                f.tPage.Text = "03"
                                                f.txtNumWrite.Text = "04"

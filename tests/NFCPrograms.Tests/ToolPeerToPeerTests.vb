@@ -46,10 +46,13 @@ Public Class ToolPeerToPeerTests
                 Click(initiator.btnConnect)
                 Assert.Contains("Connected to NFC Initiator :  ACS ACR122U PICC Interface 1", Log)
                 Assert.False(home.NewConnectionToolStripMenuItem.Enabled)
-                initiator.tbData.Text = "Hello, target"
+                initiator.tbData.Text = "Hello, target" & ChrW(&H2019) & "s"
                 Click(initiator.btnActive)
-                Assert.True(WaitFor(Function() target.tbData.Text = "Hello, target", 10000), target.tbData.Text)
-                Assert.Contains("<< Data: Hello, target", Log)
+                Assert.True(WaitFor(Function() target.tbData.Text = "Hello, target" & ChrW(&H2019) & "s", 10000), target.tbData.Text)
+                Assert.Contains("<< Data: Hello, target" & ChrW(&H2019) & "s", Log)
+                ' each length byte counts the data exchange's three command bytes too
+                Assert.Contains("< FF 00 00 00 04 D4 40 01 0F", Log)
+                Assert.Contains("< FF 00 00 00 12 D4 40 01 48 65", Log)
                 Click(target.btnQuit)
                 Click(initiator.btnQuit)
             End Sub)

@@ -47,6 +47,19 @@ Public Class ToolReaderTests
         Return home
     End Function
 
+    ''' <summary>
+    ''' Sends one command from the APDU Command window and returns the reply it shows.
+    ''' </summary>
+    Friend Shared Function SendApdu(ByVal home As MDIHome, ByVal command As String) As String
+        WhenShown(Of frmApduCommand)(Sub(f)
+                                         f.tDatain.Text = command
+                                         f.bSend.PerformClick()
+                                         f.bClose.PerformClick()
+                                     End Sub)
+        Click(home.APDUCommandToolStripMenuItem)
+        Return Forms.frmApduCommand.tDataout.Text
+    End Function
+
     <Fact>
     Public Sub StartShowsLogToolbarStatusAndClock()
         Run(Sub()
@@ -189,6 +202,21 @@ Public Class ToolReaderTests
                 Assert.Contains("No tag is in the field", Log)
                 Click(Forms.frmRC.bAntennaON)
                 Assert.Contains("Antenna Turn ON Success", Log)
+
+                ' another program holds the reader directly: the LED command fails, and the tool
+                ' is left with a card connection that still answers
+                Dim other As Integer, otherCard As Integer, before = Log.Length
+                SCardEstablishContext(SCARD_SCOPE_USER, 0, 0, other)
+                SCardConnect(other, "ACS ACR122U PICC Interface 0", SCARD_SHARE_DIRECT, 0, otherCard, 0)
+                WhenShown(Of frmLEDBuzzer)(Sub(f)
+                                               f.bApply.PerformClick()
+                                               If f.Visible Then f.bCancel.PerformClick()
+                                           End Sub)
+                Click(Forms.frmRC.bLEDbuzz)
+                SCardReleaseContext(other)
+                Assert.DoesNotContain("LED/Buzzer Success", Log.Substring(before))
+                Dim uid = String.Join("", IO.File.ReadAllBytes(IO.Path.Combine(Field, "mifare1k")).Take(4).Select(Function(b) b.ToString("X2") & " "))
+                Assert.Equal(uid & "90 00 ", SendApdu(home, "FFCA000000"))
             End Sub)
     End Sub
 
@@ -224,6 +252,7 @@ Public Class ToolReaderTests
                 Click(Forms.frmRC.bSetOP)
                 Assert.Contains("Set PICC Operating Parameter Success", Log)
             End Sub)
+        PlaceTag("mifare1k")
         Run(Sub()
                 Connect(0)
                 WhenShown(Of frmSetOP)(Sub(f)
@@ -231,6 +260,8 @@ Public Class ToolReaderTests
                                            f.bCancel.PerformClick()
                                        End Sub)
                 Click(Forms.frmRC.bSetOP)
+                ' the card commands go on through a shared T=1 connection, as before the dialog
+                Assert.Equal(SCARD_PROTOCOL_T1, ACR122UGlobalVar.Protocol)
             End Sub)
         Assert.Equal(Not before, shown)
     End Sub
@@ -269,26 +300,26 @@ Public Class ToolReaderTests
         PlaceTag("mifare1k")
         Run(Sub()
                 Dim home = Connect(0)
-                WhenShown(Of frmApduCommand)(Sub(f)
-                                                 f.tDatain.Text = "FFCA000000"
-                                                 f.bSend.PerformClick()
-                                                 f.bClose.PerformClick()
-                                             End Sub)
-                Click(home.APDUCommandToolStripMenuItem)
                 Dim tag = IO.File.ReadAllBytes(IO.Path.Combine(Field, "mifare1k"))
-                Assert.Equal(String.Join("", tag.Take(4).Select(Function(b) b.ToString("X2") & " ")) & "90 00 ", Forms.frmApduCommand.tDataout.Text)
+                Assert.Equal(String.Join("", tag.Take(4).Select(Function(b) b.ToString("X2") & " ")) & "90 00 ", SendApdu(home, "FFCA000000"))
             End Sub)
         PlaceTag(Nothing)
         Run(Sub()
                 Dim home = Connect(0)
 
+                Dim firmware As String = Nothing
                 WhenShown(Of frmDirectCommand)(Sub(f)
                                                    f.tDatain.Text = "FF00480000"
+                                                   f.bSend.PerformClick()
+                                                   firmware = f.tDataout.Text
+                                                   f.tDatain.Text = "FF00000002D404"
                                                    f.bSend.PerformClick()
                                                    f.bClose.PerformClick()
                                                End Sub)
                 Click(home.DirectCommandsToolStripMenuItem)
-                Assert.Equal("41 43 52 31 32 32 55 32 30 31 ", Forms.frmDirectCommand.tDataout.Text)
+                Assert.Equal("41 43 52 31 32 32 55 32 30 31 ", firmware)
+                ' the reader's status with no tag: its zero bytes are part of the reply
+                Assert.Equal("D5 05 00 00 00 80 90 00 ", Forms.frmDirectCommand.tDataout.Text)
             End Sub)
     End Sub
 
