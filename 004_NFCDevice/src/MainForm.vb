@@ -36,9 +36,11 @@ End Structure
 
 Public Structure SCARD_READERSTATE
     Public RdrName As String
-    Public UserData As Long
-    Public RdrCurrState As Long
-    Public RdrEventState As Long
-    Public ATRLength As Long
+    Public UserData As Integer
+    Public RdrCurrState As Integer
+    Public RdrEventState As Integer
+    Public ATRLength As Integer
+    <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValArray, _
+                                              SizeConst:=36)> _
     Public ATRValue As Byte()
 End Structure

@@ -62,7 +62,7 @@ Friend Class frmNFCDevice
     Private Const NCHITTEST As Integer = &H84
     Private Const MYCAPTION As Integer = 2
 
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
 
 #Region " Windows Form Designer generated code "
 
@@ -600,7 +600,8 @@ Friend Class frmNFCDevice
         Dim hstr As String = String.Empty
         Dim block As Integer = 0
         Dim len As Integer = 0
-        Dim flag As Boolean = True
+        ' Empty data writes nothing.
+        Dim flag As Boolean = (Strings.Len(data) > 0)
 
         While flag = True
             ' On a Mifare 1K card every fourth block (3, 7, 11, ...) is a sector trailer. It is
@@ -620,8 +621,7 @@ Friend Class frmNFCDevice
             SendBuff(3) = BlockNum
             SendBuff(4) = &H10
             For block = 0 To 15
-                ' data must not be empty, because Substring(0, 1) on an empty string throws. When
-                ' the data ends inside a block, the rest of that block stays zero from
+                ' When the data ends inside a block, the rest of that block stays zero from
                 ' ClearBuffers. A length that is an exact multiple of 16 writes no extra empty
                 ' block.
                 SendBuff(block + 5) = Strings.Asc(data.Substring(len, 1))
@@ -839,6 +839,7 @@ Friend Class frmNFCDevice
 
         End If
 
+        Return retCode
     End Function
 
     Public Sub ClearDataHandlers()
@@ -864,7 +865,7 @@ Friend Class frmNFCDevice
         SendBuff(1) = 0
         SendBuff(2) = 0
         SendBuff(3) = 0
-        SendBuff(4) = 1
+        SendBuff(4) = 4
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = 1
@@ -880,7 +881,7 @@ Friend Class frmNFCDevice
         SendBuff(1) = 0
         SendBuff(2) = 0
         SendBuff(3) = 0
-        SendBuff(4) = Convert.ToSByte(numTickets + 1, 10)
+        SendBuff(4) = Convert.ToSByte(numTickets + 4, 10)
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = 1
@@ -969,23 +970,22 @@ Friend Class frmNFCDevice
             ' get the card name byte(14)=T0 TA1(2)..TD1(11) ATRVal(12)=length of data
             ' ATRVal(13)=standard(3b)
             For i = 0 To 4
-                ' tempVal is halved four times, which divides it by 16. It equals 8 only when the
-                ' byte is exactly &H80. &H8F gives 8.9375, so that byte is kept as its hex digits
-                ' rather than "8X".
+                ' tempVal is halved four times, which divides it by 16; its whole part is 8 for any
+                ' byte from &H80 to &H8F, which becomes "8X".
                 tempVal = ATRVal(i)
                 For j = 1 To 4
                     tempVal = tempVal / 2
                 Next j
-                If i = 1 And tempVal = 8 Then
+                If i = 1 And Int(tempVal) = 8 Then
 
                     str = str & "8X"
                     hstr = hstr & "8X"
                 Else
                     If i = 4 Then
-                        str = str & Format(Hex(ATRVal(i)), "")
+                        str = str & Strings.Right("00" & Hex(ATRVal(i)), 2)
                     Else
-                        str = str & Format(Hex(ATRVal(i)), "")
-                        hstr = hstr & Format(Hex(ATRVal(i)), "")
+                        str = str & Strings.Right("00" & Hex(ATRVal(i)), 2)
+                        hstr = hstr & Strings.Right("00" & Hex(ATRVal(i)), 2)
                     End If
                 End If
 
@@ -1158,7 +1158,7 @@ Friend Class frmNFCDevice
         If ATRLen = 17 Then
             TmpStr = ""
             For i = 4 To 15
-                TmpStr = TmpStr & Format(Hex(RecvBuff(i)), "00")
+                TmpStr = TmpStr & Format(Hex(ATRVal(i)), "00")
             Next i
 
             If TmpStr = "50122345561253544E3381C3" Then
@@ -1557,11 +1557,13 @@ Friend Class frmNFCDevice
 
         cmdText = "uSP_Insert"
 
-        ' Each ticket is a separate stored-procedure call. Any exception leaves the loop and exits
-        ' before StoreTicket, so receipts already issued in this run are not written to the card.
+        ' Each ticket is a separate stored-procedure call on a connection of its own. Any exception
+        ' leaves the loop and exits before StoreTicket, so receipts already issued in this run are
+        ' not written to the card.
         For Ctr = 0 To quantityt - 1
 
             Try
+                con = New MySqlConnection(strCon)
 
                 Using con
                     cmd = New MySqlCommand

@@ -81,6 +81,14 @@ Public Class NFCDeviceTests
                 Assert.Equal("Topaz ad", device.tbData.Text)
                 Assert.Equal("Topaz ad", Text.Encoding.ASCII.GetString(TagBytes("topaz", 8, 8)))
             End Sub)
+        ' an empty ad is written as nothing
+        PlaceTag("mifare1k")
+        Run(Sub()
+                Dim device = Start()
+                ReceiveAd(device, &HFF, "")
+                Assert.Equal("", device.tbData.Text)
+                Assert.Equal(New Byte(15) {}, TagBytes("mifare1k", 4 * 16, 16))
+            End Sub)
     End Sub
 
     <Fact>
@@ -159,6 +167,9 @@ Public Class NFCDeviceTests
                     Pump(200)
                     Assert.Equal(New Byte()() {New Byte() {2}, New Byte() {2, receipts(0), receipts(1)}}, entrance.Frames)
                 End Using
+                ' each length byte counts the data exchange's three command bytes too
+                Assert.Contains("<< FF 00 00 00 04 D4 40 01 02 ", device.rbOutput.Text)
+                Assert.Contains("<< FF 00 00 00 06 D4 40 01 02 ", device.rbOutput.Text)
             End Sub)
     End Sub
 
