@@ -43,7 +43,7 @@ Public Class frmSmartPoster
         End If
         MyBase.WndProc(msg)
     End Sub
-    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Long)
+    Public Declare Sub Sleep Lib "kernel32" (ByVal dwMilliseconds As Integer)
     Public Sub ClearBuffers()
         Dim ptr As Integer
         ' Arrays declared (2048) hold 2049 elements, so 0 To 2048 covers every byte and each
@@ -300,7 +300,7 @@ Public Class frmSmartPoster
         SendBuff(1) = &H0
         SendBuff(2) = &H0
         SendBuff(3) = &H0
-        SendBuff(4) = &H1
+        SendBuff(4) = &H4
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = &H1
@@ -318,17 +318,17 @@ Public Class frmSmartPoster
         SendBuff(1) = &H0
         SendBuff(2) = &H0
         SendBuff(3) = &H0
-        ' Same length byte as SendBuff(8) of the first command; with 10 characters this is 10 and
-        ' SendLen below is 18.
-        SendBuff(4) = System.Convert.ToSByte(length, 10)
+        ' The command's three bytes and the text: with 10 characters this is 13 and SendLen below
+        ' is 18.
+        SendBuff(4) = System.Convert.ToSByte(length + 3, 10)
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = &H1
 
         For ctr = 0 To length - 1
-            ' CByte throws OverflowException for any character whose code is above 255, so the
-            ' text must stay within that range.
-            SendBuff(ctr + 8) = CByte(AscW(bytes(ctr)))
+            ' Asc gives the character's code in the ANSI code page, one byte, which the device
+            ' turns back into the character with Chr.
+            SendBuff(ctr + 8) = CByte(Asc(bytes(ctr)))
         Next
 
         SendLen = length + 8
@@ -360,7 +360,7 @@ Public Class frmSmartPoster
         SendBuff(1) = &H0
         SendBuff(2) = &H0
         SendBuff(3) = &H0
-        SendBuff(4) = &H1
+        SendBuff(4) = &H4
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = &H1
@@ -376,13 +376,13 @@ Public Class frmSmartPoster
         SendBuff(1) = &H0
         SendBuff(2) = &H0
         SendBuff(3) = &H0
-        SendBuff(4) = System.Convert.ToSByte(length, 10)
+        SendBuff(4) = System.Convert.ToSByte(length + 3, 10)
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = &H1
 
         For ctr = 0 To length - 1
-            SendBuff(ctr + 8) = CByte(AscW(bytes(ctr)))
+            SendBuff(ctr + 8) = CByte(Asc(bytes(ctr)))
         Next
 
         SendLen = length + 8
@@ -409,7 +409,7 @@ Public Class frmSmartPoster
             SendBuff(1) = &H0
             SendBuff(2) = &H0
             SendBuff(3) = &H0
-            SendBuff(4) = &H1
+            SendBuff(4) = &H4
             SendBuff(5) = &HD4
             SendBuff(6) = &H40
             SendBuff(7) = &H1
@@ -424,7 +424,7 @@ Public Class frmSmartPoster
             SendBuff(1) = &H0
             SendBuff(2) = &H0
             SendBuff(3) = &H0
-            SendBuff(4) = &H1
+            SendBuff(4) = &H4
             SendBuff(5) = &HD4
             SendBuff(6) = &H40
             SendBuff(7) = &H1
@@ -456,7 +456,7 @@ Public Class frmSmartPoster
         SendBuff(1) = &H0
         SendBuff(2) = &H0
         SendBuff(3) = &H0
-        SendBuff(4) = &H1
+        SendBuff(4) = &H4
         SendBuff(5) = &HD4
         SendBuff(6) = &H40
         SendBuff(7) = &H1

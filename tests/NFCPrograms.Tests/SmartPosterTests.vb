@@ -65,13 +65,17 @@ Public Class SmartPosterTests
     Public Sub ActivateSendsDeviceTypeAdTypeLengthAndText()
         Run(Sub()
                 Dim poster = Start()
-                poster.tbData.Text = "Hello from the poster"
+                ' a typographic apostrophe goes as its one ANSI byte, &H92
+                poster.tbData.Text = "Hello from the poster" & ChrW(&H2019) & "s"
                 Using device As New FrameCatcher()
                     Click(poster.btnActivate)
                     Pump(200)
-                    Assert.Equal(New Byte()() {New Byte() {&H3E}, New Byte() {&HFF}, New Byte() {21}, Text.Encoding.ASCII.GetBytes("Hello from the poster")}, device.Frames)
+                    Assert.Equal(New Byte()() {New Byte() {&H3E}, New Byte() {&HFF}, New Byte() {23}, Text.Encoding.ASCII.GetBytes("Hello from the poster").Concat(New Byte() {&H92, &H73}).ToArray()}, device.Frames)
                 End Using
-                Assert.Contains("Sent data: Hello from the poster", poster.rbOutput.Text)
+                Assert.Contains("Sent data: Hello from the poster" & ChrW(&H2019) & "s", poster.rbOutput.Text)
+                ' each length byte counts the data exchange's three command bytes too
+                Assert.Contains("<< FF 00 00 00 04 D4 40 01 3E ", poster.rbOutput.Text)
+                Assert.Contains("<< FF 00 00 00 1A D4 40 01 48 ", poster.rbOutput.Text)
 
                 poster.rbCinema.Checked = True
                 Using device As New FrameCatcher()
