@@ -49,7 +49,6 @@ Public Class LogIn
             csb.UserID = tbUsername.Text
             csb.Password = tbPassword.Text
             connString = csb.ConnectionString
-            conn = New MySqlConnection(connString)
 
             sqlspfind = "uSP_find"
 

@@ -356,7 +356,6 @@ Public Class frmCinemaEntrance
         Dim sqlString As String
         Dim i As Integer = 0
         sqlString = "SERVER=localhost;Port=3306;DATABASE=cinema_data;UID=root;PASSWORD=<password>"
-        sqlConnn = New MySqlConnection(sqlString)
         Dim procedure As String = String.Empty
         procedure = "uSP_find"
         For i = 0 To numTickets - 1

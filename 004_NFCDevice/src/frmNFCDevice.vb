@@ -1553,7 +1553,6 @@ Friend Class frmNFCDevice
         conBuilder.UserID = tbUser.Text
         conBuilder.Password = tbPwd.Text
         strCon = conBuilder.ConnectionString
-        con = New MySqlConnection(strCon)
 
         cmdText = "uSP_Insert"
 
