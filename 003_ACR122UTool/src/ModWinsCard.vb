@@ -15,15 +15,8 @@ Public Module ModWinsCard
     Public Const SCARD_PROTOCOL_T0 As Integer = 1
     Public Const SCARD_PROTOCOL_T1 As Integer = 2
 
-    ' The reader's escape control code, SCARD_CTL_CODE(3500), under each name its callers use.
+    ' The reader's escape control code, SCARD_CTL_CODE(3500).
     Public Const IOCTL_CCID_ESCAPE As Integer = 3225264
-    Public Const IOCTL_CCID_ESCAPE_SCARD As Integer = IOCTL_CCID_ESCAPE
-    Public Const IOCTL_CCID_ESCAPE_SCARD_CTL_CODE As Integer = IOCTL_CCID_ESCAPE
-
-    Public Enum SCARD As Integer
-        SCARD_PROTOCOL_T0 = 1
-        SCARD_PROTOCOL_T1 = 2
-    End Enum
 
     <DllImport("winscard.dll")>
     Public Function SCardEstablishContext(ByVal dwScope As Integer, ByVal pvReserved1 As Integer, ByVal pvReserved2 As Integer, ByRef phContext As Integer) As Integer

@@ -267,7 +267,7 @@ Public Class frmActive
 
         ' Sends the buffers as GetFW leaves them; nothing in this method fills Sendbuff, SendLen
         ' or RecvLen before this call.
-        G_retCode = SCardControl(hCard, &H3136B0, _
+        G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, _
                                 Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
         If G_retCode <> SCARD_S_SUCCESS Then
             frmMain.RTB1.SelectionColor = Color.Red

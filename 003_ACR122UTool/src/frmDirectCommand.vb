@@ -87,8 +87,8 @@ Public Class frmDirectCommand
         ' Reconnecting in shared T0/T1 mode and back to direct mode resets the reader, leaving
         ' hCard as a direct-mode handle.
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, _
-        ModWinsCard.SCARD.SCARD_PROTOCOL_T0 Or _
-        ModWinsCard.SCARD.SCARD_PROTOCOL_T1, _
+        SCARD_PROTOCOL_T0 Or _
+        SCARD_PROTOCOL_T1, _
         hCard, Protocol)
 
         'Disconnect connection with tag

@@ -194,7 +194,7 @@ Public Class frmMain
             ' Sends whatever Sendbuff and SendLen hold at this point. On failure it returns False
             ' before the caption and menus change, although the status line already shows the
             ' reader.
-            G_retCode = SCardControl(hCard, 3225264, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+            G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
             If G_retCode <> SCARD_S_SUCCESS Then
                 Exit Function
             End If
@@ -506,7 +506,7 @@ Public Class frmMain
     Public Function CardControl() As Integer
         Dim i As Integer
 
-        G_retCode = SCardControl(hCard, 3225264, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
         If G_retCode <> SCARD_S_SUCCESS Then
             RTB1.SelectionColor = System.Drawing.Color.Red
             RTB1.SelectedText = ModWinsCard.GetScardErrMsg(G_retCode) + System.Environment.NewLine

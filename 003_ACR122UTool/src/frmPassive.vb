@@ -62,7 +62,7 @@ Public Class frmPassive
         SendLen = 44
         RecvLen = 22
 
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             Return False
@@ -146,7 +146,7 @@ Public Class frmPassive
         SendLen = (5 + Sendbuff(4))
         RecvLen = 6
 
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             Return
@@ -170,7 +170,7 @@ Public Class frmPassive
         SendLen = (5 + Sendbuff(4))
         RecvLen = 5
 
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             Return
@@ -190,7 +190,7 @@ Public Class frmPassive
         ' RecvLength is a Byte, so this is at most 255 + 5 = 260.
         RecvLen = Convert.ToInt32(RecvLength) + 5
 
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             Return
@@ -217,7 +217,7 @@ Public Class frmPassive
         SendLen = (5 + Sendbuff(4))
         RecvLen = 5
 
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             Return
@@ -343,7 +343,7 @@ Public Class frmPassive
 
         Call ACR122UReader.GetFW()
         ' Retrieve the firmware version
-        G_retCode = SCardControl(hCard2, &H3136B0, Sendbuff(0), SendLen, Recvbuff(0), ACR122UGlobalVar.RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), ACR122UGlobalVar.RecvLen, nBytesRet)
         If G_retCode <> SCARD_S_SUCCESS Then
             frmMain.RTB1.SelectionColor = Color.Red
             frmMain.RTB1.SelectedText = GetScardErrMsg(G_retCode) & vbNewLine

@@ -84,7 +84,7 @@ Public Class frmRC
 
         ' Only this call's result is checked; the reconnect result above is not tested before
         ' sending.
-        G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE_SCARD, Sendbuff(0), SendLen, _
+        G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, _
                                 Recvbuff(0), RecvLen, nBytesRet)
 
         If G_retCode <> SCARD_S_SUCCESS Then

@@ -89,7 +89,7 @@ Public Class frmSetOP
         ' The reply is one byte holding all eight flags.
         RecvLen = 1
         '---Transmit APDU successfully ---
-        G_retCode = SCardControl(hCard, 3225264, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
+        G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
         ' On failure no button in any pair is checked, so a later Set would send 0 for every bit.
         ' The reconnects at the end are also skipped.
         If G_retCode <> 0 Then

@@ -123,7 +123,7 @@ Public Class frmSmartPoster
         DisplayOut(tmpStr, 3)
 
         ' Send APDU
-        retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE_SCARD_CTL_CODE, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
+        retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
         If retCode <> SCARD_S_SUCCESS Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             CardControl = retCode
