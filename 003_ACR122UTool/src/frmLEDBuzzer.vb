@@ -58,8 +58,8 @@ Public Class frmLEDBuzzer
         txtnoRep.Text = Microsoft.VisualBasic.Right("00" & txtnoRep.Text, 2)
 
         'here we execute
-        G_retCode = SCardDisconnect(hCard, 2)
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, 3, 0, hCard, Protocol)
+        G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, 0, hCard, Protocol)
 
         LedStateCtrl = GetLEDStateCtrl()
 
@@ -104,11 +104,11 @@ Public Class frmLEDBuzzer
         End If
 
         ' again reestablish connection back to original mode
-        G_retCode = SCardDisconnect(hCard, 2)
+        G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, 3, hCard, Protocol)
 
-        G_retCode = SCardDisconnect(hCard, 2)
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, 2, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
+        G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
     End Sub
 

@@ -162,10 +162,10 @@ Public Class frmMain
             ' direct mode with no protocol, which reaches the reader without a card. conn records
             ' which one worked: 2 for shared, 3 for direct.
             G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
-            conn = 2
+            conn = SCARD_SHARE_SHARED
             If G_retCode <> SCARD_S_SUCCESS Then
                 G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, 0, hCard, Protocol)
-                conn = 3
+                conn = SCARD_SHARE_DIRECT
                 If G_retCode <> SCARD_S_SUCCESS Then
                     RTB1.SelectionColor = System.Drawing.Color.Red
                     RTB1.SelectedText = ModWinsCard.GetScardErrMsg(G_retCode) + System.Environment.NewLine
@@ -249,7 +249,7 @@ Public Class frmMain
         ATRLen = 32
         ' Drops the current handle and reconnects shared, which also turns a direct-mode session
         ' into a shared one. The disconnect result is overwritten.
-        G_retCode = SCardDisconnect(hCard, 2)
+        G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
         If G_retCode <> SCARD_S_SUCCESS Then
             RTB1.SelectionColor = System.Drawing.Color.Red

@@ -125,7 +125,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             ' This final shared T0/T1 connection is the state every handler leaves hCard in for
@@ -183,7 +183,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             G_retCode = SCardConnect(hContext, .cmbReader.Text, SCARD_SHARE_SHARED, _
@@ -233,7 +233,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             G_retCode = SCardConnect(hContext, .cmbReader.Text, SCARD_SHARE_SHARED, _
@@ -413,7 +413,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             G_retCode = SCardConnect(hContext, .cmbReader.Text, SCARD_SHARE_SHARED, _
@@ -538,7 +538,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             G_retCode = SCardConnect(hContext, .cmbReader.Text, SCARD_SHARE_SHARED, _
@@ -595,7 +595,7 @@ Public Class frmRC
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         With frmConnect
             G_retCode = SCardConnect(hContext, .cmbReader.Text, conn, _
-                        SCARD_SHARE_DIRECT, hCard, Protocol)
+                        SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
             G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
             G_retCode = SCardConnect(hContext, .cmbReader.Text, SCARD_SHARE_SHARED, _

@@ -42,7 +42,7 @@ Public Class frmSetOP
 
         ' On failure the form hides; the reconnects below run either way, so the handle leaves
         ' DIRECT mode.
-        If G_retCode <> 0 Then
+        If G_retCode <> SCARD_S_SUCCESS Then
             frmMain.RTB1.SelectionColor() = Color.Red
             frmMain.RTB1.SelectedText = GetScardErrMsg(G_retCode) + vbNewLine
             frmMain.RTB1.Select(Len(frmMain.RTB1.Text), 0)
@@ -92,7 +92,7 @@ Public Class frmSetOP
         G_retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
         ' On failure no button in any pair is checked, so a later Set would send 0 for every bit.
         ' The reconnects at the end are also skipped.
-        If G_retCode <> 0 Then
+        If G_retCode <> SCARD_S_SUCCESS Then
             Exit Sub
         Else
             '---ISO 14443 TYPE A---
