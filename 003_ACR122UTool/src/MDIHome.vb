@@ -92,7 +92,7 @@ Public Class MDIHome
                 End If
             Case 3
                 frmMain.RTB1.Clear()
-                ' The toolbar clear also blanks the settings label. The File menu clear at 662
+                ' The toolbar clear also blanks the settings label. The File menu's Clear Logs
                 ' does not.
                 tsStatuslblSettings.Text = ""
             Case 4
@@ -230,7 +230,7 @@ Public Class MDIHome
         frmRC.bGetData_Click(sender, e)
     End Sub
 
-    Private Sub ISO144434APDUCommandToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles APDUCommandToolStripMenuItem.Click
+    Private Sub APDUCommandToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles APDUCommandToolStripMenuItem.Click
         frmApduCommand.ShowDialog()
     End Sub
 

@@ -134,7 +134,7 @@ Public Class frmActive
         Initialize()
     End Sub
 
-    Private Sub ActiveSample_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmActive_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Initialize()
         ' StartPosition is Manual, so these coordinates are kept.
         Me.Left = 50
@@ -224,7 +224,7 @@ Public Class frmActive
     Private Sub btnConnect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnConnect.Click
         Dim Count As Integer
         Dim cReaderName As String
-        Dim ReaderName As String
+        Dim FirmwareVersion As String
 
         frmMain.RTB1.SelectionColor = Color.Blue
         frmMain.RTB1.SelectedText = vbCrLf & "ACR122U PICC Interface" & vbCrLf
@@ -276,16 +276,16 @@ Public Class frmActive
             frmMain.RTB1.ScrollToCaret()
             Exit Sub
         Else
-            ReaderName = ""
+            FirmwareVersion = ""
             ' The first 25 response bytes are read as text, skipping zero bytes.
             For Count = 0 To 24
                 If Recvbuff(Count) <> 0 Then
-                    ReaderName = ReaderName + (Chr(Recvbuff(Count))) + ""
+                    FirmwareVersion = FirmwareVersion + (Chr(Recvbuff(Count))) + ""
                 End If
 
             Next
             frmMain.RTB1.SelectionColor = Color.Black
-            frmMain.RTB1.SelectedText = "Firmware Version :  " & ReaderName & vbCrLf
+            frmMain.RTB1.SelectedText = "Firmware Version :  " & FirmwareVersion & vbCrLf
             frmMain.RTB1.Select(frmMain.RTB1.Text.Length, 0)
             frmMain.RTB1.ScrollToCaret()
         End If

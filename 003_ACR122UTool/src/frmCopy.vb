@@ -10,24 +10,24 @@ Public Class frmCopy
     End Sub
 
     Private Sub bOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bOk.Click
-        Dim sbyte2, Scnt2 As Byte
+        Dim SourceBlock, TargetBlock As Byte
         ' Pads to two hex digits so CByte always gets a two-digit value, e.g. "A" becomes "0A" and
         ' an empty box becomes "00", block 0.
         txtSource.Text = Microsoft.VisualBasic.Right("00" & txtSource.Text, 2)
         txtTarget.Text = Microsoft.VisualBasic.Right("00" & txtTarget.Text, 2)
         ' "&H" makes CByte read the text as hex; two digits always fit a Byte, 00 to FF (0 to
         ' 255).
-        sbyte2 = CByte("&H" & txtSource.Text)
-        Scnt2 = CByte("&H" & txtTarget.Text)
+        SourceBlock = CByte("&H" & txtSource.Text)
+        TargetBlock = CByte("&H" & txtTarget.Text)
         frmMain.RTB1.SelectionColor = Color.Blue
         frmMain.RTB1.SelectedText = vbCrLf & "ACR122U Copy Block" & vbCrLf
         frmMain.RTB1.Select(frmMain.RTB1.Text.Length, 0) : frmMain.RTB1.ScrollToCaret()
-        CopyValueBlock(sbyte2, Scnt2)             'Copy VALUE Block
+        CopyValueBlock(SourceBlock, TargetBlock)             'Copy VALUE Block
         ' The copy counts as done only when the two status bytes left in Recvbuff are 90 00.
         If Recvbuff(0) = &H90 And Recvbuff(1) = &H0 Then
             frmMain.RTB1.SelectionColor = Color.Black
-            frmMain.RTB1.SelectedText = "Copy From Block " & Microsoft.VisualBasic.Right("00" & Hex(sbyte2), 2)
-            frmMain.RTB1.SelectedText = " To " & Microsoft.VisualBasic.Right("00" & Hex(Scnt2), 2) & vbCrLf
+            frmMain.RTB1.SelectedText = "Copy From Block " & Microsoft.VisualBasic.Right("00" & Hex(SourceBlock), 2)
+            frmMain.RTB1.SelectedText = " To " & Microsoft.VisualBasic.Right("00" & Hex(TargetBlock), 2) & vbCrLf
             frmMain.RTB1.SelectedText = "Copy Block Success" & vbCrLf
         Else
             frmMain.RTB1.SelectionColor = Color.Red

@@ -101,7 +101,7 @@ Public Class frmDirectCommand
                                 hCard, Protocol)
     End Sub
 
-    Private Sub frmApduCommand_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmDirectCommand_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.tDatain.Text = ""
         Me.tError.Text = ""
         Me.tDataout.Text = ""

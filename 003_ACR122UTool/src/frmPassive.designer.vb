@@ -24,7 +24,7 @@ Partial Class frmPassive
         Me.btnReset = New System.Windows.Forms.Button
         Me.BackgroundWorker1 = New System.ComponentModel.BackgroundWorker
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnStop = New System.Windows.Forms.Button
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.cbReader = New System.Windows.Forms.ComboBox
         Me.RecvGroup = New System.Windows.Forms.GroupBox
@@ -60,7 +60,7 @@ Partial Class frmPassive
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.btnStop)
         Me.GroupBox1.Controls.Add(Me.GroupBox2)
         Me.GroupBox1.Controls.Add(Me.RecvGroup)
         Me.GroupBox1.Controls.Add(Me.btnPassive)
@@ -71,15 +71,15 @@ Partial Class frmPassive
         Me.GroupBox1.TabIndex = 23
         Me.GroupBox1.TabStop = False
         '
-        'Button1
+        'btnStop
         '
-        Me.Button1.Enabled = False
-        Me.Button1.Location = New System.Drawing.Point(179, 181)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(87, 23)
-        Me.Button1.TabIndex = 26
-        Me.Button1.Text = "Stop Receiving"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnStop.Enabled = False
+        Me.btnStop.Location = New System.Drawing.Point(179, 181)
+        Me.btnStop.Name = "btnStop"
+        Me.btnStop.Size = New System.Drawing.Size(87, 23)
+        Me.btnStop.TabIndex = 26
+        Me.btnStop.Text = "Stop Receiving"
+        Me.btnStop.UseVisualStyleBackColor = True
         '
         'GroupBox2
         '
@@ -160,7 +160,7 @@ Partial Class frmPassive
     Friend WithEvents btnReset As System.Windows.Forms.Button
     Friend WithEvents BackgroundWorker1 As System.ComponentModel.BackgroundWorker
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnStop As System.Windows.Forms.Button
     Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
     Friend WithEvents cbReader As System.Windows.Forms.ComboBox
     Friend WithEvents RecvGroup As System.Windows.Forms.GroupBox

@@ -100,7 +100,7 @@ Public Class frmPassive
         btnConnect.Enabled = False
         btnPassive.Enabled = False
         RecvGroup.Enabled = False
-        Button1.Enabled = False
+        btnStop.Enabled = False
         tbData.Clear()
         cbReader.Text = ""
         Call Init()
@@ -114,7 +114,7 @@ Public Class frmPassive
         BackgroundWorker1.CancelAsync()
     End Sub
 
-    Private Sub PassiveSample_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPassive_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Top = 320
         Me.Left = 50
         Call Initialize()
@@ -372,7 +372,7 @@ Public Class frmPassive
 
     Private Sub btnPassive_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPassive.Click
         btnPassive.Enabled = False
-        Button1.Enabled = True
+        btnStop.Enabled = True
         isStart = True
 
         ' RunWorkerAsync throws while the worker is busy; btnPassive is disabled first and is
@@ -381,12 +381,12 @@ Public Class frmPassive
         btnReset.Enabled = False
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnStop_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStop.Click
         isStart = False
         BackgroundWorker1.CancelAsync()
 
         'Control
-        Button1.Enabled = False
+        btnStop.Enabled = False
         tbData.Text = ""
     End Sub
 

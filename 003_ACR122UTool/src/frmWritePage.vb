@@ -40,9 +40,9 @@ Public Class frmWritePage
             End If
         End If
 
-        Dim PageNum As Byte = CInt(txtNumWrite.Text)
-        Dim CSE As Byte
-        Dim SWA As Byte
+        Dim NumBytes As Byte = CInt(txtNumWrite.Text)
+        Dim SW1 As Byte
+        Dim SW2 As Byte
         Dim data_write As String
 
         data_write = txtdata.Text
@@ -57,7 +57,7 @@ Public Class frmWritePage
             st_pos = 1
             ' Runs once per 4-byte page. For example, 12 bytes starting at page 5 writes pages 5,
             ' 6 and 7.
-            For j = 0 To (PageNum / 4) - 1
+            For j = 0 To (NumBytes / 4) - 1
                 If rbASC.Checked = True Then
                     ' Each page takes 4 ASCII characters or 8 hex digits, starting at the 1-based
                     ' position st_pos.
@@ -90,10 +90,10 @@ Public Class frmWritePage
 
         ' Recvbuff holds only the last exchange, so this status comes from the last page written
         ' or from the page that failed and ended the loop. Only 90 00 counts as success.
-        CSE = Recvbuff(0)
-        SWA = Recvbuff(1)
+        SW1 = Recvbuff(0)
+        SW2 = Recvbuff(1)
 
-        If (CSE = &H90) And (SWA = &H0) Then
+        If (SW1 = &H90) And (SW2 = &H0) Then
             frmMain.RTB1.SelectedText = "< Total Number of Bytes to Write: " & txtNumWrite.Text & vbLf
             frmMain.RTB1.SelectedText = "Write Page Success" & vbCrLf
         Else

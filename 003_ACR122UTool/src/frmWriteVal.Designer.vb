@@ -22,7 +22,7 @@ Partial Class frmWriteVal
         Me.bOk = New System.Windows.Forms.Button()
         Me.bCancel = New System.Windows.Forms.Button()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.bSign = New System.Windows.Forms.Button()
         Me.txtVal = New System.Windows.Forms.TextBox()
         Me.Label1 = New System.Windows.Forms.Label()
         Me.txtblockNo = New System.Windows.Forms.TextBox()
@@ -50,7 +50,7 @@ Partial Class frmWriteVal
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.Button1)
+        Me.GroupBox1.Controls.Add(Me.bSign)
         Me.GroupBox1.Controls.Add(Me.txtVal)
         Me.GroupBox1.Controls.Add(Me.Label1)
         Me.GroupBox1.Controls.Add(Me.txtblockNo)
@@ -61,15 +61,15 @@ Partial Class frmWriteVal
         Me.GroupBox1.TabIndex = 8
         Me.GroupBox1.TabStop = False
         '
-        'Button1
+        'bSign
         '
-        Me.Button1.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.Button1.Location = New System.Drawing.Point(206, 39)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(29, 24)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "+/-"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.bSign.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.bSign.Location = New System.Drawing.Point(206, 39)
+        Me.bSign.Name = "bSign"
+        Me.bSign.Size = New System.Drawing.Size(29, 24)
+        Me.bSign.TabIndex = 3
+        Me.bSign.Text = "+/-"
+        Me.bSign.UseVisualStyleBackColor = True
         '
         'txtVal
         '
@@ -139,5 +139,5 @@ Partial Class frmWriteVal
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents txtVal As System.Windows.Forms.TextBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents bSign As System.Windows.Forms.Button
 End Class

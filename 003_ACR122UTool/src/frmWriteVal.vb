@@ -126,8 +126,8 @@ Public Class frmWriteVal
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, _
-                              ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub bSign_Click(ByVal sender As System.Object, _
+                              ByVal e As System.EventArgs) Handles bSign.Click
 
         ' Empty text becomes "00" so CLng can parse it; as zero it stays unsigned.
         If txtVal.Text = "" Then txtVal.Text = Microsoft.VisualBasic.Right("00" & txtVal.Text, 2)

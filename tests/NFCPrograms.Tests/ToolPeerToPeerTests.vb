@@ -71,10 +71,10 @@ Public Class ToolPeerToPeerTests
                 Click(target.btnConnect)
                 Click(target.btnPassive)
                 Assert.False(target.btnPassive.Enabled)
-                Assert.True(target.Button1.Enabled, Log)
+                Assert.True(target.btnStop.Enabled, Log)
 
-                Click(target.Button1)
-                Assert.False(target.Button1.Enabled)
+                Click(target.btnStop)
+                Assert.False(target.btnStop.Enabled)
                 ' The receive loop ends once its pending get data is answered: play the other
                 ' device with an empty length frame and an empty data frame.
                 IO.File.WriteAllBytes(IO.Path.Combine(Field, "air", "0000-test-a"), New Byte() {0})
