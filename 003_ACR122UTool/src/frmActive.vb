@@ -280,7 +280,7 @@ Public Class frmActive
             ' The first 25 response bytes are read as text, skipping zero bytes.
             For Count = 0 To 24
                 If Recvbuff(Count) <> 0 Then
-                    FirmwareVersion = FirmwareVersion + (Chr(Recvbuff(Count))) + ""
+                    FirmwareVersion = FirmwareVersion + Chr(Recvbuff(Count))
                 End If
 
             Next

@@ -34,9 +34,9 @@ Public Class frmAuth
 
         '-----------------do Key Type Set to Global variable
         If cmbKeyType.SelectedIndex = 0 Then
-            KeyType = &H60     '----Type A
+            KeyType = KEYTYPES.ACR122_AUTHENTICATE_TYPE_A
         Else
-            KeyType = &H61     '----Type B
+            KeyType = KEYTYPES.ACR122_AUTHENTICATE_TYPE_B
         End If
 
         '---------------do Key No Set to Global Variable

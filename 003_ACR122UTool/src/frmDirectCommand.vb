@@ -36,7 +36,6 @@ Public Class frmDirectCommand
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, _
         0, hCard, Protocol)
 
-        DataIn = ""
         DataIn = tDatain.Text
 
         'Clear Buffers

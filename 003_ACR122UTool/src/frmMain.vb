@@ -204,11 +204,11 @@ Public Class frmMain
             ' bytes are skipped, not treated as the end of the text.
             For i = 0 To 24
                 If (Recvbuff(i) <> 0) Then
-                    myString = myString & Chr(Recvbuff(i)) & ""
+                    myString = myString & Chr(Recvbuff(i))
                 End If
             Next i
 
-            MDIHome.tsStatuslblFW.Text = myString.ToString
+            MDIHome.tsStatuslblFW.Text = myString
             frmConnect.bCConnect.Text = "Disconnect"
             EnableRC()
             EnableRC_Menu()

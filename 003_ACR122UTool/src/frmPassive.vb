@@ -188,7 +188,7 @@ Public Class frmPassive
 
         SendLen = (5 + Sendbuff(4))
         ' RecvLength is a Byte, so this is at most 255 + 5 = 260.
-        RecvLen = Convert.ToInt32(RecvLength) + 5
+        RecvLen = RecvLength + 5
 
         G_retCode = SCardControl(hCard2, IOCTL_CCID_ESCAPE, Sendbuff(0), SendLen, Recvbuff(0), RecvLen, nBytesRet)
 
@@ -356,7 +356,7 @@ Public Class frmPassive
         ' Only the first 25 reply bytes are read, and zero bytes are skipped.
         For i = 0 To 24
             If Recvbuff(i) <> 0 Then
-                sFirm = sFirm & Chr(Recvbuff(i)) & ""
+                sFirm = sFirm & Chr(Recvbuff(i))
             End If
         Next
         frmMain.RTB1.SelectionColor = Color.Black

@@ -109,7 +109,7 @@ Public Class frmRC
             ' Zero bytes are dropped rather than ending the string, so a zero anywhere in 0 to 24
             ' is simply skipped.
             If Recvbuff(k) <> 0 Then
-                retStr = retStr & Chr(Recvbuff(k)) & ""
+                retStr = retStr & Chr(Recvbuff(k))
             End If
             k = k + 1
         Loop While k <= 24

@@ -15,7 +15,6 @@ Public Class frmReadVal
         Dim A As Integer
         Dim Val As Long
         Dim SW1, SW2 As Byte
-        Dim _Bytes(0 To 262) As Double
         Dim tmpstr As String
 
         ' Padding to two hex digits turns "5" into "05" and an empty box into "00", so an empty
@@ -33,13 +32,11 @@ Public Class frmReadVal
         ' counts as success.
         SW1 = Recvbuff(4) : SW2 = Recvbuff(5)
         If SW1 = &H90 And SW2 = &H0 Then
-            _Bytes(0) = Recvbuff(0) : _Bytes(1) = Recvbuff(1)
-            _Bytes(2) = Recvbuff(2) : _Bytes(3) = Recvbuff(3)
             tmpstr = ""
 
             ' Bytes join most significant first, e.g. 00 00 01 F4 gives "000001F4", which is 500.
             For A = 0 To 3
-                tmpstr = tmpstr & Strings.Right("00" & Hex(_Bytes(A)), 2)
+                tmpstr = tmpstr & Strings.Right("00" & Hex(Recvbuff(A)), 2)
             Next
 
             ' Eight hex digits parse as a signed 32-bit Integer, so FFFFFFFF logs as -1.

@@ -37,7 +37,6 @@ Public Class frmWriteBBlock
         NoWrite = CByte(CInt(txtNumWrite.Text))
 
 
-        WrData = ""
         WrData = txtdata.Text
         If NoWrite <> Len(WrData) Then
             txtdata.Focus()
