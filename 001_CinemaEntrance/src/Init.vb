@@ -9,11 +9,6 @@ Public Class Init
 
     Private Sub Init_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim WaitCounter As Integer
-        Dim ReaderIndex As Integer
-        Dim ReaderExist As String = String.Empty
-        Dim pbNothing As String = String.Empty
-
-        ReaderIndex = 0
 
         ' Pads sReaderList with 2049 null characters (0 To 2048 inclusive) so it is long enough
         ' for SCardListReaders to write the null-separated reader names into.
@@ -25,7 +20,7 @@ Public Class Init
         ' ReaderCount goes to SCardListReaders as the buffer length argument.
         frmCinemaEntrance.ReaderCount = 255
 
-        frmCinemaEntrance.retCode = SCardEstablishContext(SCARD_SCOPE_USER, 0&, 0&, frmCinemaEntrance.hContext)
+        frmCinemaEntrance.retCode = SCardEstablishContext(SCARD_SCOPE_USER, 0, 0, frmCinemaEntrance.hContext)
         If frmCinemaEntrance.retCode <> SCARD_S_SUCCESS Then
             frmCinemaEntrance.DisplayOut(GetScardErrMsg(frmCinemaEntrance.retCode), 2)
         Else

@@ -32,7 +32,6 @@ Public Class LogIn
         Dim connString As String
         Dim i As Integer = 0
         Dim sqlspfind As String = String.Empty
-        Dim strResult As String = String.Empty
 
         ' Empty fields only move focus; no connection is attempted until both are filled.
         If (tbUsername.Text = "") Then

@@ -96,8 +96,8 @@ Public Class frmCinemaEntrance
         DisplayOut(SendString, 3)
 
         'Transmit the byte command
-        retCode = SCardControl(hCard, 3225264, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
-        If retCode <> 0 Then
+        retCode = SCardControl(hCard, IOCTL_CCID_ESCAPE, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
+        If retCode <> SCARD_S_SUCCESS Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
         End If
@@ -162,7 +162,7 @@ Public Class frmCinemaEntrance
         If (retCode <> SCARD_S_SUCCESS) Then Exit Sub
     End Sub
 
-    Private Sub CinemaEntrance_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmCinemaEntrance_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         initialize()
     End Sub
 
@@ -352,7 +352,7 @@ Public Class frmCinemaEntrance
     End Function
     Public Sub ConfirmTickets()
         Dim sqlCom As MySqlCommand
-        Dim sqlConnn As MySqlConnection
+        Dim sqlConn As MySqlConnection
         Dim sqlString As String
         Dim i As Integer = 0
         sqlString = "SERVER=localhost;Port=3306;DATABASE=cinema_data;UID=root;PASSWORD=<password>"
@@ -361,8 +361,8 @@ Public Class frmCinemaEntrance
         For i = 0 To numTickets - 1
             Redeemed = 0
             Try
-                sqlConnn = New MySqlConnection(sqlString)
-                Using sqlConnn
+                sqlConn = New MySqlConnection(sqlString)
+                Using sqlConn
                     'Add parameter details
 
                     sqlCom = New MySqlCommand
@@ -373,8 +373,8 @@ Public Class frmCinemaEntrance
                     sqlCom.Parameters.Add(New MySqlParameter("?ReceiptNum", Convert.ToInt32(ReceiptNum(i))))
                     sqlCom.Parameters.Add(New MySqlParameter("?Result", MySql.Data.MySqlClient.MySqlDbType.Int32))
                     sqlCom.Parameters("?Result").Direction = ParameterDirection.Output
-                    sqlCom.Connection = sqlConnn
-                    sqlConnn.Open()
+                    sqlCom.Connection = sqlConn
+                    sqlConn.Open()
                     sqlCom.ExecuteNonQuery()
                     Redeemed = CInt(sqlCom.Parameters("?Result").Value)
                 End Using
@@ -420,7 +420,7 @@ Public Class frmCinemaEntrance
         Me.Close()
     End Sub
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActivate.Click
+    Private Sub btnActivate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnActivate.Click
         Dim rspString As String
         Dim i As Integer
 
@@ -444,7 +444,7 @@ Public Class frmCinemaEntrance
 
         DisplayOut("Waiting for other device to change modes", 1)
 
-        Sleep(Int(1500.0))                        'Sleep (1.5 sec)
+        Sleep(1500)                        'Sleep (1.5 sec)
 
         DisplayOut("Entering active mode", 1)
         retCode = SetActive()
