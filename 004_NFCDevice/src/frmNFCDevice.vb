@@ -11,11 +11,11 @@ Friend Class frmNFCDevice
     Public ReaderCount As Integer
     Public Protocol As Integer
     ''' <summary>
-    ''' hCard1 is the direct-mode handle used by CardControl, and hcard2 is the card handle used by
+    ''' hCard1 is the direct-mode handle used by CardControl, and hCard2 is the card handle used by
     ''' SendAPDU. ReaderConn and CardConn record which one is open.
     ''' </summary>
     Public hCard1 As Integer
-    Public hcard2 As Integer
+    Public hCard2 As Integer
     Public nBytesRet As Integer
 
     Public RdrState As SCARD_READERSTATE
@@ -128,9 +128,9 @@ Friend Class frmNFCDevice
             hstr = hstr & Strings.Right("00" & Hex(SendBuff(i)), 2) & " "
         Next i
         DisplayOut(hstr, 3)
-        ' This goes through hcard2, the card handle opened by MemCardConnect. Callers set SendLen
+        ' This goes through hCard2, the card handle opened by MemCardConnect. Callers set SendLen
         ' and RecvLen before calling, and the log prints RecvLen received bytes.
-        retCode = SCardTransmit(hcard2, ioRequest, SendBuff(0), SendLen, ioRequest, RecvBuff(0), RecvLen)
+        retCode = SCardTransmit(hCard2, ioRequest, SendBuff(0), SendLen, ioRequest, RecvBuff(0), RecvLen)
         If retCode <> 0 Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
@@ -158,9 +158,9 @@ Friend Class frmNFCDevice
 
         ' CardControl goes through hCard1, the direct-mode handle. The log shows as many bytes as
         ' the caller set in RecvLen.
-        retcode = SCardControl(hCard1, 3225264, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
+        retCode = SCardControl(hCard1, IOCTL_CCID_ESCAPE, SendBuff(0), SendLen, RecvBuff(0), RecvLen, nBytesRet)
         If retCode <> 0 Then
-            DisplayOut(GetScardErrMsg(retcode), 2)
+            DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
         End If
 
@@ -200,7 +200,7 @@ Friend Class frmNFCDevice
     End Sub
 
     ''' <summary>
-    ''' Modes 1 and 3 go through CardControl on hCard1. Mode 2 goes through SendAPDU on hcard2, so
+    ''' Modes 1 and 3 go through CardControl on hCard1. Mode 2 goes through SendAPDU on hCard2, so
     ''' it needs the card connection. Any other mode sends nothing.
     ''' </summary>
     Public Sub SetOpPar(ByVal mode As Integer)
@@ -240,7 +240,7 @@ Friend Class frmNFCDevice
             SendBuff(4) = 0
             SendLen = 5
             RecvLen = 2
-            retcode = CardControl()
+            retCode = CardControl()
             If retCode <> 0 Then Exit Sub
 
         End If
@@ -385,7 +385,7 @@ Friend Class frmNFCDevice
         ' tmp was read from the first reply before ClearBuffers wiped RecvBuff. Asking for tmp + 5
         ' bytes and reading indexes 3 to RecvLen - 3 yields exactly tmp characters. With tmp = 16,
         ' RecvLen is 21 and the characters come from indexes 3 to 18.
-        RecvLen = Convert.ToInt32(tmp) + 5
+        RecvLen = tmp + 5
         retCode = CardControl()
         If retCode <> 0 Then Exit Sub
 
@@ -456,7 +456,7 @@ Friend Class frmNFCDevice
         SendBuff(5) = &HD4
         SendBuff(6) = &H86
         SendLen = &H7
-        RecvLen = Convert.ToInt32(tmp) + 5
+        RecvLen = tmp + 5
         retCode = CardControl()
         If retCode <> 0 Then Exit Sub
 
@@ -488,15 +488,15 @@ Friend Class frmNFCDevice
     Public Function MemCardConnect() As Long
         SetOpPar(2)
 
-        retCode = SCardDisconnect(hCard1, 2)
+        retCode = SCardDisconnect(hCard1, SCARD_UNPOWER_CARD)
         retCode = SCardReleaseContext(hContext)
-        retCode = SCardEstablishContext(0, 0, 0, hContext)
+        retCode = SCardEstablishContext(SCARD_SCOPE_USER, 0, 0, hContext)
         If retCode <> 0 Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
         End If
 
-        retCode = SCardConnect(hContext, cbReader.SelectedItem.ToString(), 2, 2, hcard2, Protocol)
+        retCode = SCardConnect(hContext, cbReader.SelectedItem.ToString(), SCARD_SHARE_SHARED, SCARD_PROTOCOL_T1, hCard2, Protocol)
         If retCode <> 0 Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             tbData.Text = "Memory card not detected"
@@ -511,20 +511,20 @@ Friend Class frmNFCDevice
     End Function
 
     ''' <summary>
-    ''' The reverse of MemCardConnect: it drops hcard2 and opens hCard1 in share mode 3, which is
+    ''' The reverse of MemCardConnect: it drops hCard2 and opens hCard1 in share mode 3, which is
     ''' logged as Direct Mode. CardControl needs this handle.
     ''' </summary>
     Public Function DeviceReconnect() As Long
 
-        retCode = SCardDisconnect(hcard2, 2)
+        retCode = SCardDisconnect(hCard2, SCARD_UNPOWER_CARD)
         retCode = SCardReleaseContext(hContext)
-        retCode = SCardEstablishContext(0, 0, 0, hContext)
+        retCode = SCardEstablishContext(SCARD_SCOPE_USER, 0, 0, hContext)
         If retCode <> 0 Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
         End If
 
-        retCode = SCardConnect(hContext, cbReader.SelectedItem.ToString(), 3, 0, hCard1, Protocol)
+        retCode = SCardConnect(hContext, cbReader.SelectedItem.ToString(), SCARD_SHARE_DIRECT, 0, hCard1, Protocol)
         If retCode <> 0 Then
             DisplayOut(GetScardErrMsg(retCode), 2)
             Return retCode
@@ -913,7 +913,7 @@ Friend Class frmNFCDevice
         ' length.
         ATRLen = 32
 
-        retCode = SCardStatus(hcard2, cbReader.Text, ReaderLen, dwState, dwActProtocol, ATRVal(0), ATRLen)
+        retCode = SCardStatus(hCard2, cbReader.Text, ReaderLen, dwState, dwActProtocol, ATRVal(0), ATRLen)
         If retCode <> 0 Then
             DisplayOut(retCode, 2)
             Return retCode
@@ -1187,9 +1187,9 @@ Friend Class frmNFCDevice
     Private Sub CloseLabel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseLabel.Click
         ' Only the handle marked as open by the flags is disconnected.
         If (ReaderConn = True) Then
-            retCode = SCardDisconnect(hCard1, 2)
+            retCode = SCardDisconnect(hCard1, SCARD_UNPOWER_CARD)
         ElseIf (CardConn = True) Then
-            retCode = SCardDisconnect(hcard2, 2)
+            retCode = SCardDisconnect(hCard2, SCARD_UNPOWER_CARD)
         End If
         retCode = SCardReleaseContext(hContext)
 
@@ -1252,7 +1252,7 @@ Friend Class frmNFCDevice
 
             DisplayOut("Waiting for other device to change modes", 1)
             ' This blocks the UI thread for 1.5 seconds while the other device switches modes.
-            Sleep(Int(1500))
+            Sleep(1500)
 
             DisplayOut("Entering active mode", 1)
 
@@ -1341,7 +1341,7 @@ Friend Class frmNFCDevice
         ElseIf (DevType = &H11) Then
 
             DisplayOut("Waiting for other device to change modes", 1)
-            Sleep(Int(1500))
+            Sleep(1500)
 
             DisplayOut("Entering active mode", 1)
 
@@ -1388,14 +1388,14 @@ Friend Class frmNFCDevice
         End Try
     End Sub
 
-    Private Sub PictureBox1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestart.Click
+    Private Sub btnRestart_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRestart.Click
 
         ' SetOpPar(3) goes through hCard1, so it must run before that handle is disconnected.
         ' Initialize then shows the Init dialog again.
         SetOpPar(3)
-        retCode = SCardDisconnect(hCard1, 2)
+        retCode = SCardDisconnect(hCard1, SCARD_UNPOWER_CARD)
 
-        retCode = SCardDisconnect(hcard2, 2)
+        retCode = SCardDisconnect(hCard2, SCARD_UNPOWER_CARD)
         retCode = SCardReleaseContext(hContext)
 
         Initialize()
@@ -1521,7 +1521,7 @@ Friend Class frmNFCDevice
 
         Dim Ctr As Integer = 0
 
-        Dim quantityt As Integer = Convert.ToInt32(cbTickNum.Text)
+        Dim quantity As Integer = Convert.ToInt32(cbTickNum.Text)
         Dim ctr1 As Integer = 0
         ' Every slot is set to -1 to mark it unused. StoreTicket stops at the first -1, so this
         ' reset must run before the purchase loop.
@@ -1559,7 +1559,7 @@ Friend Class frmNFCDevice
         ' Each ticket is a separate stored-procedure call on a connection of its own. Any exception
         ' leaves the loop and exits before StoreTicket, so receipts already issued in this run are
         ' not written to the card.
-        For Ctr = 0 To quantityt - 1
+        For Ctr = 0 To quantity - 1
 
             Try
                 con = New MySqlConnection(strCon)
