@@ -285,13 +285,13 @@ Public Class frmSmartPoster
     Public Sub SendSmartAdData()
         Dim data As String
         Dim length, ctr As Integer
-        Dim bytes(255) As Char
+        Dim chars(255) As Char
 
         data = tbData.Text
         ctr = 0
         length = data.Length
         For ctr = 0 To length - 1
-            bytes(ctr) = data.Substring(ctr, 1)
+            chars(ctr) = data.Substring(ctr, 1)
         Next
 
         ClearBuffers()
@@ -328,7 +328,7 @@ Public Class frmSmartPoster
         For ctr = 0 To length - 1
             ' Asc gives the character's code in the ANSI code page, one byte, which the device
             ' turns back into the character with Chr.
-            SendBuff(ctr + 8) = CByte(Asc(bytes(ctr)))
+            SendBuff(ctr + 8) = CByte(Asc(chars(ctr)))
         Next
 
         SendLen = length + 8
@@ -345,13 +345,13 @@ Public Class frmSmartPoster
     Public Sub SendCinemaAdData()
         Dim data As String
         Dim length, ctr As Integer
-        Dim bytes(255) As Char
+        Dim chars(255) As Char
 
         data = tbData.Text
         ctr = 0
         length = data.Length
         For ctr = 0 To length - 1
-            bytes(ctr) = data.Substring(ctr, 1)
+            chars(ctr) = data.Substring(ctr, 1)
         Next
 
         ClearBuffers()
@@ -382,7 +382,7 @@ Public Class frmSmartPoster
         SendBuff(7) = &H1
 
         For ctr = 0 To length - 1
-            SendBuff(ctr + 8) = CByte(Asc(bytes(ctr)))
+            SendBuff(ctr + 8) = CByte(Asc(chars(ctr)))
         Next
 
         SendLen = length + 8
@@ -572,7 +572,7 @@ Public Class frmSmartPoster
         'WAIT FOR DEVICE AFTER SET PASSIVE TO AVOID FAILURE OF SUBSEQUENT COMMANDS
         DisplayOut("Waiting for other device to change modes", 1)
         ' This runs on the UI thread, so the form does not repaint or respond for the 1.5 seconds.
-        Sleep(Int(1500.0))
+        Sleep(1500)
 
         DisplayOut("Entering active mode", 1)
         retCode = SetActive()
@@ -761,7 +761,7 @@ Public Class frmSmartPoster
     ''' <summary>
     ''' Clearing leaves tbData empty, which btnActivate_Click refuses until new text is typed.
     ''' </summary>
-    Private Sub Label4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnErase.Click
+    Private Sub btnErase_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnErase.Click
         tbData.Text = ""
     End Sub
 
