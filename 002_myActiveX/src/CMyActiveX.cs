@@ -56,7 +56,7 @@ namespace myActiveX
                 ref int RecvBuffLen);
         int hContext = 0;
         int hCard = 0;
-        int hProtocol = 0;
+        int activeProtocol = 0;
 
         public CMyActiveX()
         {
@@ -64,8 +64,7 @@ namespace myActiveX
 
         public int EstablishContext()
         {
-            int hResult = 0;
-            hResult = SCardEstablishContext(0, 0, 0, ref hContext);
+            SCardEstablishContext(0, 0, 0, ref hContext);
 
             return hContext;
         }
@@ -78,7 +77,7 @@ namespace myActiveX
                                    2,   //share mode = SCARD_SHARE_SHARED;
                                    3,   //prefer to use T=0, T=1 protocol;
                                    ref hCard,
-                                   ref hProtocol);
+                                   ref activeProtocol);
             if (hResult != 0)
                 hCard = 0;
 
@@ -90,17 +89,17 @@ namespace myActiveX
             int hResult = 0;
             SCARD_IO_REQUEST sendData = new SCARD_IO_REQUEST();
             sendData.cbPciLength = 8;
-            sendData.dwProtocol = hProtocol;
+            sendData.dwProtocol = activeProtocol;
 
             SCARD_IO_REQUEST recvData = new SCARD_IO_REQUEST();
             recvData.cbPciLength = 8;
-            recvData.dwProtocol = hProtocol;
+            recvData.dwProtocol = activeProtocol;
 
             byte[] sendBuf = new byte[sendLen];
             int recvLen = expectedRecvLen;
             byte[] recvBuf = new byte[recvLen];
 
-            sendBuf = StringToHex(command.Replace(" ", ""));
+            sendBuf = HexToBytes(command.Replace(" ", ""));
 
             if (sendLen < 0 || sendLen > sendBuf.Length)
                 throw new ArgumentOutOfRangeException("sendLen");
@@ -123,12 +122,12 @@ namespace myActiveX
             return strResult;
         }
 
-        private static byte[] StringToHex(string data)
+        private static byte[] HexToBytes(string data)
         {
             int iLen = data.Length;
             int iNewLen = 0;
             int k = 0;
-            byte[] temdata;
+            byte[] bytes;
 
             if (iLen % 2 == 0)
             {
@@ -140,13 +139,13 @@ namespace myActiveX
                 data = data.PadRight(iLen + 1, '0');
             }
 
-            temdata = new byte[iNewLen];
+            bytes = new byte[iNewLen];
             for (k = 0; k < iNewLen; k++)
             {
-                temdata[k] = Convert.ToByte(data.Substring(k * 2, 2), 16);
+                bytes[k] = Convert.ToByte(data.Substring(k * 2, 2), 16);
             }
 
-            return temdata;
+            return bytes;
         }
     }
 }
