@@ -16,9 +16,9 @@ Public Class frmActive
     Private Sub Init()
         Const RdrCount As Integer = 255
         Dim ReaderList As String = ""
-        Dim Rdrname As String = ""
+        Dim ReaderGroup As String = ""
         Dim Index As Integer
-        Dim RdrCountStruNum As Integer
+        Dim ReaderListLen As Integer
         Index = 0
         ' Index runs 0 to 255, so the buffer holds 256 NUL characters while the length passed is
         ' 255.
@@ -27,7 +27,7 @@ Public Class frmActive
             Index = Index + 1
         End While
 
-        RdrCountStruNum = RdrCount
+        ReaderListLen = RdrCount
         frmMain.ClearBuffers()
 
         'Establish the context
@@ -43,7 +43,7 @@ Public Class frmActive
 
         'List the connected Reader devices connected
         cbReader.Items.Clear()
-        G_retCode = SCardListReaders(hContext, Rdrname, ReaderList, RdrCountStruNum)
+        G_retCode = SCardListReaders(hContext, ReaderGroup, ReaderList, ReaderListLen)
         If G_retCode <> SCARD_S_SUCCESS Then
             frmMain.RTB1.SelectionColor = Color.Red
             frmMain.RTB1.SelectedText = GetScardErrMsg(G_retCode) & vbCrLf

@@ -76,11 +76,11 @@ Public Class frmInc
             e.Handled = True
         End If
 
-        Dim txtVal1 As String = ""
+        Dim digits As String = ""
 
         ' Hyphens do not count toward the nine-digit limit.
-        txtVal1 = Replace(txtVal.Text, "-", "")
-        If Len(txtVal1) = 9 And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 And Asc(e.KeyChar) <> 13 Then
+        digits = Replace(txtVal.Text, "-", "")
+        If Len(digits) = 9 And Asc(e.KeyChar) <> 8 And Asc(e.KeyChar) <> 7 And Asc(e.KeyChar) <> 13 Then
             txtVal.Text = ""
             txtVal.MaxLength = 9
         End If
@@ -91,10 +91,10 @@ Public Class frmInc
             Exit Sub
         End If
 
-        Dim txtVal1 As String = ""
+        Dim digits As String = ""
 
-        txtVal1 = Replace(txtVal.Text, "-", "")
-        If Len(txtVal1) = 9 Then bOk.Focus()
+        digits = Replace(txtVal.Text, "-", "")
+        If Len(digits) = 9 Then bOk.Focus()
 
     End Sub
 

@@ -123,7 +123,7 @@ Public Class frmMain
     ''' </summary>
     Public Function Initialize() As Boolean
         Dim bReaderList As String = ""
-        Dim szReaders As String = ""
+        Dim szGroups As String = ""
         Dim lenReader As Int32
         Dim indx As Integer
 
@@ -136,7 +136,7 @@ Public Class frmMain
 
         G_retCode = SCardEstablishContext(SCARD_SCOPE_USER, 0, 0, hContext)
         If G_retCode = SCARD_S_SUCCESS Then
-            G_retCode = SCardListReaders(hContext, szReaders, bReaderList, lenReader)
+            G_retCode = SCardListReaders(hContext, szGroups, bReaderList, lenReader)
             If G_retCode = SCARD_S_SUCCESS Then
                 frmConnect.cmbReader.Text = ""
 

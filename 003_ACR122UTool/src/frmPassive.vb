@@ -246,16 +246,16 @@ Public Class frmPassive
 
     Public Sub Init()
         Dim nReaders As Integer
-        Dim temp As String
-        Dim readername As String
+        Dim readerGroup As String
+        Dim readerList As String
 
         '// Calculate dummy string with length 256
-        readername = ""
-        temp = ""
-        ' readername is a 256-character buffer of nulls for SCardListReaders to fill; nReaders
+        readerList = ""
+        readerGroup = ""
+        ' readerList is a 256-character buffer of nulls for SCardListReaders to fill; nReaders
         ' passes its size.
         For count As Integer = 0 To 255
-            readername = readername & vbNullChar
+            readerList = readerList & vbNullChar
         Next
 
         '// Set number of readers
@@ -277,7 +277,7 @@ Public Class frmPassive
         cbReader.Items.Clear()
 
         '// List all available Reader
-        G_retCode = SCardListReaders(hContext2, temp, readername, nReaders)
+        G_retCode = SCardListReaders(hContext2, readerGroup, readerList, nReaders)
 
         If G_retCode <> SCARD_S_SUCCESS Then
             frmMain.RTB1.SelectionColor = Color.Red
@@ -287,7 +287,7 @@ Public Class frmPassive
             Exit Sub
         End If
 
-        LoadListControl(cbReader, readername)
+        LoadListControl(cbReader, readerList)
 
         '// Select first reader
         If cbReader.Items.Count > 0 Then

@@ -78,11 +78,11 @@ Public Class frmWriteVal
         Else
             e.Handled = True
         End If
-        Dim x As String = ""
-        x = Replace(txtVal.Text, "-", "")
+        Dim digits As String = ""
+        digits = Replace(txtVal.Text, "-", "")
         ' Counts digits without the minus sign; a ninth digit clears the field instead of
         ' extending it.
-        If Len(x) = 8 And Asc(e.KeyChar) <> Keys.Back And _
+        If Len(digits) = 8 And Asc(e.KeyChar) <> Keys.Back And _
                           Asc(e.KeyChar) <> 7 And _
                           Asc(e.KeyChar) <> Keys.Enter Then
 
@@ -106,9 +106,9 @@ Public Class frmWriteVal
 
         If e.KeyCode = Keys.ShiftKey Then Exit Sub
 
-        Dim x As String = ""
-        x = Replace(txtVal.Text, "-", "")
-        If Len(x) = 8 Then bOk.Focus()
+        Dim digits As String = ""
+        digits = Replace(txtVal.Text, "-", "")
+        If Len(digits) = 8 Then bOk.Focus()
 
     End Sub
 
