@@ -105,7 +105,7 @@ Public Class frmLEDBuzzer
 
         ' again reestablish connection back to original mode
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)

@@ -161,7 +161,7 @@ Public Class frmMain
             ' Tries a shared connection with protocol mask 3 first. If that fails, it connects in
             ' direct mode with no protocol, which reaches the reader without a card. conn records
             ' which one worked: 2 for shared, 3 for direct.
-            G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
+            G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
             conn = SCARD_SHARE_SHARED
             If G_retCode <> SCARD_S_SUCCESS Then
                 G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_DIRECT, 0, hCard, Protocol)
@@ -250,7 +250,7 @@ Public Class frmMain
         ' Drops the current handle and reconnects shared, which also turns a direct-mode session
         ' into a shared one. The disconnect result is overwritten.
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
         If G_retCode <> SCARD_S_SUCCESS Then
             RTB1.SelectionColor = System.Drawing.Color.Red
             RTB1.SelectedText = ModWinsCard.GetScardErrMsg(G_retCode) + System.Environment.NewLine
@@ -283,9 +283,9 @@ Public Class frmMain
 
                 strSend = "> Active Protocol: "
                 Select Case Protocol
-                    Case 1
+                    Case SCARD_PROTOCOL_T0
                         strSend = strSend & "T=0"
-                    Case 2
+                    Case SCARD_PROTOCOL_T1
                         strSend = strSend & "T=CL"
                     ' Unlisted protocols print the message followed by an empty line.
                     Case Else

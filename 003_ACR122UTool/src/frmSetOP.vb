@@ -59,12 +59,12 @@ Public Class frmSetOP
         '---first disconnect from the card---
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         '---then reconnect to the card---
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
         '---first disconnect from the card---
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         '---then reconnect to the card now with SHARED access---
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
     End Sub
 
     Private Sub bCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bCancel.Click
@@ -152,12 +152,12 @@ Public Class frmSetOP
         '---first disconnect from the card---
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         '---then reconnect to the card---
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, conn, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
         '---first disconnect from the card---
         G_retCode = SCardDisconnect(hCard, SCARD_UNPOWER_CARD)
         '---then reconnect to the card now with SHARED access---
-        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, 3, hCard, Protocol)
+        G_retCode = SCardConnect(hContext, frmConnect.cmbReader.Text, SCARD_SHARE_SHARED, SCARD_PROTOCOL_T0 Or SCARD_PROTOCOL_T1, hCard, Protocol)
 
     End Sub
 End Class
