@@ -930,9 +930,9 @@ Friend Class frmNFCDevice
 
         str = "Active Protocol"
         Select Case dwActProtocol
-            Case 1
+            Case SCARD_PROTOCOL_T0
                 str = str & "T=0"
-            Case 2
+            Case SCARD_PROTOCOL_T1
                 str = str & "T=1"
             Case Else
                 str = "No protocol is defined."
